@@ -1,0 +1,4 @@
+Partial Class winput
+    Inherits System.Windows.Forms.Form
+
+End Class
