@@ -29,6 +29,13 @@ Public Class a0
     Public basePkgs() As String, wbpackage As String, popmsg As String, ipclient As String, countryCode As String, tCountry As String, RlibraryUpdate As String
 
     Public loginstatus = 0, newinstall = 0
+    Public lastChkTime As Date
+    Public tstr(6) As String
+
+    '登录回复第 8 字段: .dst 关键字, 原样保存
+    Sub tstrp1(ByVal field As String)
+        tstr = Split(field, "~")
+    End Sub
 
     Sub a0_refresh(newProj As Boolean)
         nv = 0

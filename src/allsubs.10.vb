@@ -85,7 +85,7 @@ Partial Module allsubs
         theTxtBox.select(theTxtBox.text.length, 0)
     End Sub
     Public Sub chkWrtRprofile(ByVal Rversion As String)
-        Dim sitePath As String = formRCH.msdpath & "\" & Rversion & "\etc\Rprofile.site"
+        Dim sitePath As String = a0.msdpath & "\" & Rversion & "\etc\Rprofile.site"
         ' The backup is made only once, so later runs never overwrite the first copy.
         If File.Exists(sitepath) And Not File.Exists(sitepath & "_backup") Then File.Copy(sitepath, sitepath & "_backup")
         ' False replaces the whole file. The code page comes from rencode.
@@ -96,8 +96,8 @@ Partial Module allsubs
     End Sub
     Public Sub wrtMyCode()
         ' Creates the folder first so the script path exists before writing.
-        If Not Directory.Exists(formRCH.wkpath & "\mycode") Then Directory.CreateDirectory(formRCH.wkpath & "\mycode")
-        Dim dsname As String = "mycode", fullname As String = formRCH.wkpath & "\mycode\mycode.R"
+        If Not Directory.Exists(a0.wkpath & "\mycode") Then Directory.CreateDirectory(a0.wkpath & "\mycode")
+        Dim dsname As String = "mycode", fullname As String = a0.wkpath & "\mycode\mycode.R"
         all_Rfunction.wrtRDataSteps(dsname, fullname, False, False, False, "0")
     End Sub
 End Module

@@ -193,7 +193,7 @@ Partial Public Class winput
         ' svydesign
         tbParm(27) = "svydesign"
         If chksvydesign.Checked Then
-            tbVset(27) = VarDataForm.svydesign
+            tbVset(27) = a0.svydesign
         Else : tbVset(27) = ""
         End If
         ' ped
@@ -256,13 +256,13 @@ Partial Public Class winput
         ' gives no id above 0. For example, with only colvar resolved the value is "<field> NA NA
         ' NA".
         ixv = varname2varid(tbVset(17))
-        If ixv > 0 Then tbVset(36) = Split(VarDataForm.vtxt(ixv), vbNullChar)(1) Else tbVset(36) = "NA"
+        If ixv > 0 Then tbVset(36) = Split(a0.vtxt(ixv), vbNullChar)(1) Else tbVset(36) = "NA"
         ixv = varname2varid(tbVset(18))
-        If ixv > 0 Then tbVset(36) &= " " & Split(VarDataForm.vtxt(ixv), vbNullChar)(1) Else tbVset(36) &= " NA"
+        If ixv > 0 Then tbVset(36) &= " " & Split(a0.vtxt(ixv), vbNullChar)(1) Else tbVset(36) &= " NA"
         ixv = varname2varid(tbVset(19))
-        If ixv > 0 Then tbVset(36) &= " " & Split(VarDataForm.vtxt(ixv), vbNullChar)(1) Else tbVset(36) &= " NA"
+        If ixv > 0 Then tbVset(36) &= " " & Split(a0.vtxt(ixv), vbNullChar)(1) Else tbVset(36) &= " NA"
         ixv = varname2varid(tbVset(20))
-        If ixv > 0 Then tbVset(36) &= " " & Split(VarDataForm.vtxt(ixv), vbNullChar)(1) Else tbVset(36) &= " NA"
+        If ixv > 0 Then tbVset(36) &= " " & Split(a0.vtxt(ixv), vbNullChar)(1) Else tbVset(36) &= " NA"
 
         ' Only these variable slots count toward success. A title, decimals, filter or options on
         ' their own still return False.
