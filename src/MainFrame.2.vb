@@ -195,7 +195,7 @@ Partial Public Class MainFrame
             Case "D"
                 Dim tssid = transEmailPassword(a0.useremail & ">>" & a0.userpwd & ">>" & ssid, 31)
                 Dim checkurl As String = a0.wb3w + "?p=" & CName(1) + "&sr=CH" + "&ss=" + tssid
-                System.Diagnostics.Process.Start(checkurl)
+                ShellStart(checkurl)
                 Exit Sub
             Case "O"
                 aboutme.ShowDialog()

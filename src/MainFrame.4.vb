@@ -242,7 +242,7 @@ Partial Public Class MainFrame
             writeMenuHTML()
         End If
         If System.IO.File.Exists(homename) Then
-            System.Diagnostics.Process.Start(homename)
+            ShellStart(homename)
         End If
     End Sub
 
@@ -251,7 +251,7 @@ Partial Public Class MainFrame
         writeMenuHTML()
         Dim homename As String = a0.wkpath + "\" + a0.projname + "_website\index.html"
         If System.IO.File.Exists(homename) Then
-            System.Diagnostics.Process.Start(homename)
+            ShellStart(homename)
         End If
     End Sub
 
@@ -285,7 +285,7 @@ Partial Public Class MainFrame
                 ' The token encodes the archive size along with the code and project name.
                 Dim wb3ssidpwd As String = transEmailPassword(a0.empowerUcode + ">>" + a0.projname + ">>" & fsz, 31)
                 If E_secu = MsgBoxResult.Yes Then
-                    Process.Start(a0.wb3w + "?p=uploadHtmlZip" + "&zz=" + wb3ssidpwd)
+                    ShellStart(a0.wb3w + "?p=uploadHtmlZip" + "&zz=" + wb3ssidpwd)
                 End If
             Else
                 MsgBox(msg_uploadzip)

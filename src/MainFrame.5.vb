@@ -140,7 +140,7 @@ Partial Public Class MainFrame
 
         Dim p As Process
 
-        p = Process.Start(rbatfilename)
+        p = ShellStart(rbatfilename)
 
         p.WaitForExit()
         runRprogram = p.ExitCode
@@ -268,14 +268,14 @@ Partial Public Class MainFrame
             view_webshow.showhtmfile(fName)
             view_webshow.Focus()
         ElseIf InStr(1, " PDF ", fend, CompareMethod.Text) > 0 Then
-            System.Diagnostics.Process.Start(fName)
+            ShellStart(fName)
         ElseIf InStr(1, " XLS EPD ", fend, CompareMethod.Text) > 0 Then
             ' The Excel prompt appears only when an Excel path is set. Otherwise the file opens by
             ' association if the format check passes, or else in the data viewer.
             If excelExe > "" AndAlso MsgBox("Open with Excel?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 System.Diagnostics.Process.Start(excelExe, fName)
             ElseIf a1_newproject.chkxlsformat(fName) Then
-                System.Diagnostics.Process.Start(fName)
+                ShellStart(fName)
             Else
                 dataview.Show()
                 dataview.Focus()
@@ -284,9 +284,9 @@ Partial Public Class MainFrame
         End If
     End Sub
     Private Sub txtwkpath_dClick(sender As Object, e As EventArgs) Handles txtwkpath.DoubleClick
-        System.Diagnostics.Process.Start(txtwkpath.Text.ToString)
+        ShellStart(txtwkpath.Text.ToString)
     End Sub
     Private Sub lblwkpath_dClick(sender As Object, e As EventArgs) Handles lblwkpath.DoubleClick
-        System.Diagnostics.Process.Start(txtwkpath.Text.ToString)
+        ShellStart(txtwkpath.Text.ToString)
     End Sub
 End Class

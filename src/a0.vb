@@ -697,7 +697,7 @@ Public Class a0
             sro = New StreamWriter(install_bat_file, False, System.Text.Encoding.GetEncoding(rencode))
             sro.WriteLine(msdpath & "\" & RdefaultVersion & "\bin\" & osbitstr & "\Rscript " & msdpath & "\installPackage.R")
             sro.Close()
-            System.Diagnostics.Process.Start(install_bat_file)
+            ShellStart(install_bat_file)
         End If
     End Sub
 

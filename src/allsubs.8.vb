@@ -268,7 +268,7 @@ Partial Module allsubs
     End Function
     Public Sub showHelp(frmName As String)
         Dim ss As String = transEmailPassword(a0.useremail & ">>" & a0.userpwd & ">>" & ssid, 31)
-        Process.Start(a0.wb3w & "?sr=CH&p=manuals&m=" & frmName & "&ss=" & ss)
+        ShellStart(a0.wb3w & "?sr=CH&p=manuals&m=" & frmName & "&ss=" & ss)
     End Sub
 
 End Module

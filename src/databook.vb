@@ -26,7 +26,7 @@ Public Class databook
         Dim msg = vbCrLf & "Databook page saved in:" & vbCrLf & pjfn
         If writeRpgm(rpgm) Then
             MainFrame.runRprogram(rpgm, True, msg)
-            If IO.File.Exists(pjfn) Then Process.Start(pjfn)
+            If IO.File.Exists(pjfn) Then ShellStart(pjfn)
         End If
     End Sub
 

@@ -352,7 +352,7 @@ L0:
             ' with its associated program.
             Process.Start(MainFrame.excelExe, curFile)
         Else
-            Process.Start(curFile)
+            ShellStart(curFile)
         End If
     End Sub
 End Class
