@@ -8,13 +8,16 @@ bin=$rv/bin/x64
 mkdir -p "$bin" "$rv/library" "$rv/etc"
 
 # bin/x64: R, Rscript, Rterm.exe run Debian's R; Rgui.exe runs the given script with Rscript.
-wrap() { printf '#!/bin/sh\n# Stand-in %s: runs Debian'"'"'s R.\nexec %s "$@"\n' "$1" "$2" > "$bin/$1"; chmod +x "$bin/$1"; }
+# Like R for Windows on a Chinese system they run in the GBK locale (the program's rencode 936) where that locale is generated.
+loc=$(locale -a 2>/dev/null | grep -i -m1 '^zh_CN\.gbk$' || true)
+wrap() { printf '#!/bin/sh\n# Stand-in %s: runs Debian'"'"'s R.\n%s\nexec %s "$@"\n' "$1" "${loc:+export LC_ALL=$loc}" "$2" > "$bin/$1"; chmod +x "$bin/$1"; }
 wrap R "$(command -v R)"
 wrap Rscript "$(command -v Rscript)"
 wrap Rterm.exe "$(command -v R)"
 cat > "$bin/Rgui.exe" <<'EOF'
 #!/bin/sh
 # Stand-in Rgui.exe: `Rgui.exe --args "file.R"` runs file.R with Rscript (no editor window).
+PATH=$(dirname "$0"):$PATH
 for a in "$@"; do
   case "$a" in --*) ;; *) f=$(printf '%s' "$a" | tr '\\' /); cd "$(dirname "$f")" && exec Rscript --vanilla "$f" ;; esac
 done
