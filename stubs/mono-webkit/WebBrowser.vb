@@ -153,6 +153,8 @@ Namespace Mono.WebKit
         End Sub
 
         Public Sub Reload() Implements INavigation.Reload
+            ' Mono's Control.OnEnabledChanged calls Refresh, so every modal dialog would reload the page; only the program's own Refresh does
+            If New Diagnostics.StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "OnEnabledChanged") Then Return
             If PageUrl IsNot Nothing Then Navigate(PageUrl, False)
         End Sub
 

@@ -1,4 +1,5 @@
 '文本工具: 两个表按 ID 列合并
+<Collection("ui")>
 Public Class TextToolsTests
 
     <Fact>
@@ -23,6 +24,7 @@ Public Class TextToolsTests
                 CallPriv(f, "menuFile1_dropDownOpening", Nothing, EventArgs.Empty)
                 CallPriv(f, "matchcombine1_Click", Nothing, EventArgs.Empty)
                 SetField(f, "outxlsname", outf)
+                OnDialog = Nothing
                 f.save2new()
                 f.Close()
             End Sub)

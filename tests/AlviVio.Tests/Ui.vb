@@ -3,6 +3,19 @@ Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
+'所有测试在一个集合中; 结束时停止界面线程, 以便卸载测试的应用程序域
+<CollectionDefinition("ui")>
+Public Class UiCollection
+    Implements ICollectionFixture(Of UiFixture)
+End Class
+
+Public Class UiFixture
+    Implements IDisposable
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.Stop()
+    End Sub
+End Class
+
 '所有窗体都在一个界面线程上运行, 与程序本身一样 (默认实例属于创建它的线程)
 Public Module Ui
     Private invoker As Control
@@ -30,19 +43,29 @@ Public Module Ui
         started.WaitOne()
     End Sub
 
+    Private ReadOnly seen As New HashSet(Of Form)
     Private Sub Answer(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Visible Then Continue For
+            If Not f.Visible Then seen.Remove(f)
+            If Not f.Visible OrElse seen.Contains(f) Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
+                seen.Add(f)
                 Dim txt As String = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                 Dim buttons As MessageBoxButtons = f.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                 Messages.Add(txt)
                 Dim want As DialogResult = If(Answers.Count > 0, Answers.Dequeue(), If(buttons = MessageBoxButtons.YesNo Or buttons = MessageBoxButtons.YesNoCancel, DialogResult.Yes, DialogResult.OK))
-                f.DialogResult = want
+                '消息框在计时器事件之外关闭, 以免关闭时引起的新消息框无人回答
+                f.BeginInvoke(Sub() f.DialogResult = want)
             ElseIf f.Modal AndAlso OnDialog IsNot Nothing Then
-                OnDialog(f)
+                seen.Add(f)
+                Dim handler = OnDialog
+                f.BeginInvoke(Sub() handler(f))
             End If
         Next
+    End Sub
+
+    Public Sub [Stop]()
+        If invoker IsNot Nothing Then invoker.BeginInvoke(Sub() Application.ExitThread())
     End Sub
 
     '在界面线程上执行

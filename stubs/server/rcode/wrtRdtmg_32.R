@@ -1,0 +1,1 @@
+wrtRdtmg_31.R
