@@ -281,7 +281,7 @@ Public Class a1_newproject
         If StrComp(ssdformat, "RDATA") = 0 Then ' 读入R data文件
             writejunk.WriteLine("load(""" & Replace(a0.ssdname & ".Rdata", "\", "/") & """)")
 
-            writejunk.WriteLine("EmpowerStatsR<-get(ls())")
+            writejunk.WriteLine("EmpowerStatsR<-get(ls()[1])")
         Else
             ' Non-R formats are read by the inlined readEPD function and saved as <ssdname>.Rdata
             ' for later loading.
