@@ -152,8 +152,13 @@ Module Server
         If msg IsNot Nothing Then
             Return "<html><head><meta charset=""utf-8""><title>" & msg & "</title></head><body>" & msg & "</body></html>"
         End If
+        Dim body As String = ReadData("rcode", codeName).Replace(vbCrLf, vbLf)
+        ' the library functions that the code calls go with it
+        For Each f As String In Directory.GetFiles(Path.Combine(dataDir, "rlib"), "*.R")
+            If body.Contains(Path.GetFileNameWithoutExtension(f) & "(") Then body = ReadData("rlib", Path.GetFileName(f)).Replace(vbCrLf, vbLf) & vbLf & body
+        Next
         Dim code As String = "fnm <- " & RStr(fnm) & vbLf & "idx <- " & RStr(idx) & vbLf & "tbn <- " & RStr(tbn) & vbLf &
-            "pm <- " & RStr(pm) & vbLf & ReadData("rcode", codeName).Replace(vbCrLf, vbLf)
+            "pm <- " & RStr(pm) & vbLf & body
         Return "<html><head><meta charset=""utf-8""><title>" & p & "</title></head><body><pre>" & SEP & idx & SEP & tbn & SEP &
             fnm & SEP & RCODE & vbLf & code & vbLf & RCODE & vbLf & SEP & "</pre></body></html>"
     End Function

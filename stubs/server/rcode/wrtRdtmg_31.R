@@ -4,28 +4,6 @@
 # must be in it, 0 = must not, 2 or . = free; idcompress 1 trims spaces around IDs).
 # pm fields: othdata (files joined by "|"), id, set, outfile, idcompress, othfmt (format codes, space-separated).
 # Writes <outfile>.Rdata (object EmpowerStatsR), <outfile>.xls (tab-delimited) and <fnm>.htm in the datastep folder.
-readEPD <- function(inFile, fmt) {
-  fmt <- toupper(fmt)
-  if (fmt == "RDATA") { e <- new.env(); load(inFile, e); return(as.data.frame(get(ls(e)[1], e))) }
-  if (fmt == "SAS7BDAT") return(as.data.frame(haven::read_sas(inFile)))
-  if (fmt == "XPT") return(as.data.frame(haven::read_xpt(inFile)))
-  if (fmt == "SAV") {
-    d <- foreign::read.spss(inFile, to.data.frame = TRUE, use.value.labels = FALSE)
-    vl <- attr(d, "variable.labels")
-    for (i in seq_along(d)) {
-      attr(d[[i]], "label") <- unname(vl[names(d)[i]])
-      attr(d[[i]], "labels") <- attr(d[[i]], "value.labels")
-    }
-    return(d)
-  }
-  base <- sub("[0-9.].*$", "", fmt)
-  if (!base %in% c("TAB", "CSV", "TXT")) stop("readEPD: data format ", fmt, " can not be read here")
-  q <- sub("\\..*$", "", substring(fmt, 4))
-  quote <- paste0("", if (grepl("2", q) || (base == "CSV" && q == "")) "\"", if (grepl("1", q)) "'")
-  skip <- if (grepl("\\.", fmt)) as.integer(sub("^.*\\.", "", fmt)) else 0
-  read.table(inFile, header = TRUE, sep = c(TAB = "\t", CSV = ",", TXT = "")[[base]], quote = quote, skip = skip,
-             stringsAsFactors = FALSE, comment.char = "", na.strings = c("NA", "", "."), strip.white = TRUE, fill = TRUE)
-}
 local({
   p <- strsplit(paste0(pm, "$"), "$", fixed = TRUE)[[1]]
   fs <- strsplit(p[1], "|", fixed = TRUE)[[1]]
