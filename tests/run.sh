@@ -1,9 +1,6 @@
 #!/bin/bash
 # The test command: builds the program, its stand-ins and the tests, then runs every test under Mono and Xvfb.
 set -e
-# one test run at a time on this machine: they share the service stand-in's port
-exec 9>/tmp/alvivio-tests.lock
-flock 9
 export XDG_CONFIG_HOME=${XDG_CONFIG_HOME:-$(mktemp -d)}
 source "$(dirname "$0")/../stubs/env.sh"
 dotnet build "$root/tests/AlviVio.Tests/AlviVio.Tests.vbproj" -c Debug -nologo -v q
