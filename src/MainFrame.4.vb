@@ -15,6 +15,9 @@ Partial Public Class MainFrame
 
         SplitContainer2.Dock = DockStyle.Fill
 
+        ' In the panel before it loads, so that its Load leaves it there rather than making it an MDI child.
+        formObj.TopLevel = False
+        SplitContainer2.Panel1.Controls.Add(formObj)
         formObj.Visible = True
         Dim curName As String = formObj.name.ToString.Trim
         SplitContainer2.Panel1.Controls.Add(formObj)

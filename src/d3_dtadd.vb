@@ -107,7 +107,7 @@ Public Class d3_dtadd
         End If
     End Sub
     Private Sub me_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        Me.MdiParent = MainFrame
+        If Parent Is Nothing Then Me.MdiParent = MainFrame
         chkcommonvar.Visible = False
         btnchgoutput.Visible = False
         MainFrame.curFormObj = Me

@@ -13,7 +13,7 @@ Public Class d4_mvar2mobs
     End Sub
 
     Private Sub d4_mv2mr_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.MdiParent = MainFrame
+        If Parent Is Nothing Then Me.MdiParent = MainFrame
         MainFrame.curFormObj = Me
     End Sub
     Public Sub loadform(ByVal importDtmgNumber As Integer, ByVal tbname As String, ByVal tbidx As Integer)

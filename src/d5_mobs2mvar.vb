@@ -13,7 +13,7 @@ Public Class d5_mobs2mvar
 
     Private Sub me_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The form runs inside the main window and registers itself as the current form.
-        Me.MdiParent = MainFrame
+        If Parent Is Nothing Then Me.MdiParent = MainFrame
         MainFrame.curFormObj = Me
 
     End Sub

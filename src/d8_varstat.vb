@@ -26,7 +26,7 @@ Public Class d8_varstat
     End Sub
 
     Private Sub me_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.MdiParent = MainFrame
+        If Parent Is Nothing Then Me.MdiParent = MainFrame
         MainFrame.curFormObj = Me
 
         ' Keeps the collapsed height so btnsltnv can restore it.

@@ -8,7 +8,7 @@ Partial Public Class winput
     Private Sub form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Other code finds the active input form through MainFrame.curFormObj.
         MainFrame.curFormObj = Me
-        Me.MdiParent = MainFrame
+        If Parent Is Nothing Then Me.MdiParent = MainFrame
         sasmacLsbName = "winput"
 
         ' The GEE type list is filled before it is hidden below, so its items are already there
