@@ -219,7 +219,7 @@ Public Class cond_compare
 
         ' The row count comes from a0.nnv, or from a0.nv when thisTableIndex is 1.
         Dim endx As Integer = a0.nnv
-        If MainFrame.curFormObj.thisTableIndex = 1 Then
+        If MainFrame.curFormObj IsNot Nothing AndAlso MainFrame.curFormObj.thisTableIndex = 1 Then
             endx = a0.nv
         End If
 

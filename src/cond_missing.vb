@@ -207,7 +207,7 @@ Public Class cond_missing
         lstvars.Items.Clear()
 
         Dim covset As Integer = a0.nnv
-        If MainFrame.curFormObj.thisTableIndex = 1 Then
+        If MainFrame.curFormObj IsNot Nothing AndAlso MainFrame.curFormObj.thisTableIndex = 1 Then
             covset = a0.nv
         End If
 

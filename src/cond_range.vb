@@ -257,7 +257,7 @@ Public Class cond_range
         lstvars.Items.Clear()
         ' On table 1 the count a0.nv is used; otherwise a0.nnv.
         Dim nv As Integer = a0.nnv
-        If MainFrame.curFormObj.thisTableIndex = 1 Then nv = a0.nv
+        If MainFrame.curFormObj IsNot Nothing AndAlso MainFrame.curFormObj.thisTableIndex = 1 Then nv = a0.nv
         For jj As Integer = 1 To nv
             ' Each vtxt entry is split on Chr(0): field 0 is the name, field 4 the label and field
             ' 1 the type, so an entry needs at least five fields. The item text jj sits in the

@@ -232,7 +232,7 @@ Public Class var_categorize
         If Trim(refcond) > "" Then
             ' The reference condition becomes an R subset of the source variable. An empty
             ' condition passes the whole variable.
-            refx = ovname & "[(" & refcond & ")]"
+            refx = ovname & "[(" & txt2Rformula(refcond, True) & ")]"
         Else
             refx = ovname
         End If

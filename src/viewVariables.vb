@@ -312,13 +312,13 @@ Public Class viewVariables
         lng = Len(vst)
         txt1 = ""
         txt2 = ""
-        ist = InStr(fml, vst)
+        ist = InStr(fmlstr, vst)
         chkvarinformula = False
         ' Errors from reading past either end of the formula are ignored, and scanning continues.
         On Error Resume Next
         While ist > 0
-            txt1 = Mid(fml, ist - 1, 1)
-            txt2 = Mid(fml, ist + lng, 1)
+            txt1 = Mid(fmlstr, ist - 1, 1)
+            txt2 = Mid(fmlstr, ist + lng, 1)
             Dim chk1 As String = "/*+-( =><,^'" + Chr(34)
             Dim chk2 As String = "+-/*) =><^,'" + Chr(34)
             If (InStr(1, chk1, txt1) > 0) And (InStr(1, chk2, txt2) > 0) Then
@@ -1128,7 +1128,7 @@ Public Class viewVariables
         Dim sw As StreamWriter = New StreamWriter(rfn, True, System.Text.Encoding.GetEncoding(rencode))
         ' Forward slashes are used because the path sits inside an R string literal.
         Dim tfn1 As String = tbfn.Replace("\", "/")
-        sw.WriteLine("write.table(EmpowerStatsR,file=""" + tfn1 + """,append=FALSE,quote=FALSE,sep='\t',row.names=FALSE)")
+        sw.WriteLine("write.table(LanveRenR,file=""" + tfn1 + """,append=FALSE,quote=FALSE,sep='\t',row.names=FALSE)")
         sw.Close()
         Dim rcd As Object = MainFrame.runRprogram(rfn, False, "")
         ' The table is shown only when the R run returns 0 and the file exists.
