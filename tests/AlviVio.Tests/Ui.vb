@@ -59,13 +59,31 @@ Public Module Ui
             ElseIf f.Modal AndAlso OnDialog IsNot Nothing Then
                 seen.Add(f)
                 Dim handler = OnDialog
-                f.BeginInvoke(Sub() handler(f))
+                '处理出错时写出错误并关闭对话框, 以免测试停在它上面
+                f.BeginInvoke(Sub()
+                                  Try
+                                      handler(f)
+                                  Catch ex As Exception
+                                      Console.Error.WriteLine(ex)
+                                      f.DialogResult = DialogResult.Abort
+                                  End Try
+                              End Sub)
             End If
         Next
     End Sub
 
     Public Sub [Stop]()
-        If invoker IsNot Nothing Then invoker.BeginInvoke(Sub() Application.ExitThread())
+        If invoker Is Nothing Then Return
+        '窗体在界面线程上释放, 以免卸载应用程序域时由终结器释放 (Mono 在那里出错)
+        Run(Sub()
+                Dim defaults = GetType(Global.AlviVio.My.MyProject.MyForms).GetFields(All).Select(Function(f) TryCast(f.GetValue(Global.AlviVio.My.MyProject.Forms), Form))
+                For Each f In Application.OpenForms.Cast(Of Form).Concat(defaults).Where(Function(x) x IsNot Nothing).ToList()
+                    f.Dispose()
+                Next
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
+            End Sub)
+        invoker.BeginInvoke(Sub() Application.ExitThread())
     End Sub
 
     '在界面线程上执行
@@ -109,7 +127,7 @@ End Module
 
 '私有成员 (窗体的字段和事件处理程序)
 Public Module Priv
-    Private Const All As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static
+    Friend Const All As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static
 
     Public Sub SetField(o As Object, name As String, value As Object)
         o.GetType().GetField(name, All).SetValue(o, value)

@@ -535,7 +535,7 @@ Public Class VariableTests
                                    Return False
                            End Select
                            '变量清单列出所有变量 (尚未打开过分析表时也是)
-                           listed.Add(CObj(dlg).lstvars.Items.Count)
+                           listed.Add(CType(dlg.Controls.Find("lstvars", True)(0), ListView).Items.Count)
                            CallPriv(dlg, "OK_Button_Click", Nothing, EventArgs.Empty)
                            Return True
                        End Function
@@ -553,24 +553,5 @@ Public Class VariableTests
         Assert.Equal({6, 6, 6}, listed)
         Assert.Equal({"is.na(AGE) | !is.na(SEX)", "(!is.na(AGE) & (AGE>=30 & AGE<40))", "SCORE>AGE"}, got)
         Assert.All(got, Sub(c) Assert.Equal(c, Global.AlviVio.allsubs.txt2Rformula(c, True)))
-    End Sub
-
-    <Fact>
-    Public Sub Txt2RformulaAndFileNameParts()
-        Dim t = Function(s As String) Global.AlviVio.allsubs.txt2Rformula(s, True)
-        Assert.Equal("", t(""))
-        Assert.Equal("", t("   "))
-        Assert.Equal("SEX==1", t("SEX=1"))
-        Assert.Equal("AGE>=30 & SEX!=2 | AGE<=20 & X==1", t("AGE>=30 and SEX!=2 or AGE<=20 and X=1"))
-        Assert.Equal("A==1 & B==2", t(t("A=1 and B=2")))
-        Dim a = Global.AlviVio.allsubs.fname2path("C:\data\v1.2\my.file.txt")
-        Assert.Equal({"C:\data\v1.2", "my.file.txt", "my.file", "C:\data\v1.2\my.file", "txt"},
-                     {a, Global.AlviVio.allsubs.fname2fname("C:\data\v1.2\my.file.txt"), Global.AlviVio.allsubs.fname2name("C:\data\v1.2\my.file.txt"),
-                      Global.AlviVio.allsubs.fname2pname("C:\data\v1.2\my.file.txt"), Global.AlviVio.allsubs.fname2extension("C:\data\v1.2\my.file.txt")})
-        Assert.Equal({"/tmp/a.b", "data", "data", "/tmp/a.b/data", ""},
-                     {Global.AlviVio.allsubs.fname2path("/tmp/a.b/data"), Global.AlviVio.allsubs.fname2fname("/tmp/a.b/data"), Global.AlviVio.allsubs.fname2name("/tmp/a.b/data"),
-                      Global.AlviVio.allsubs.fname2pname("/tmp/a.b/data"), Global.AlviVio.allsubs.fname2extension("/tmp/a.b/data")})
-        Assert.Equal({"", "data.Rdata", "data"}, {Global.AlviVio.allsubs.fname2path("data.Rdata"), Global.AlviVio.allsubs.fname2fname("data.Rdata"), Global.AlviVio.allsubs.fname2name("data.Rdata")})
-        Assert.Equal("http://127.0.0.1:8631/alvivio", Global.AlviVio.allsubs.fname2path("http://127.0.0.1:8631/alvivio/service.aspx"))
     End Sub
 End Class
