@@ -159,6 +159,7 @@ Public Class a1_openproject
                 End If
                 If Not IO.File.Exists(delimited(0) & "\" & a0.ssdname & ".Rdata") Then
                     MsgBox("请将原始的数据文件: " & delimited(1) & ".Rdata 复制到：" & a0.wkpath, , "数据文件未找到")
+                    FILE.Close()
                     Exit Function
                 End If
             End If
@@ -169,11 +170,13 @@ line2:
         If a0.runpcR Then
             If Not IO.File.Exists(a0.ssdpath & "\" & a0.ssdname & ".Rdata") Then
                 MsgBox("数据文件: " & a0.ssdpath & "\" & a0.ssdname & ".Rdata 未找到！", , "数据文件未找到")
+                FILE.Close()
                 Exit Function
             End If
         End If
         If Not IO.File.Exists(a0.wkpath & "\" & a0.dstname) Then
             MsgBox("请将数据分布文件（.dst）: " & delimited(0) & "\" & delimited(2) & " 移到 " & a0.wkpath, , ".dst 文件未找到")
+            FILE.Close()
             Exit Function
         End If
 
@@ -397,6 +400,7 @@ line2:
         lstrecentprojects.Items.Clear()
         If idx = 0 Then
             iniloadindex = idx
+            readmsdProjects()
             lstrecentprojects.Items.Clear()
             For x1 As Integer = 1 To a0.noldproject
                 lstrecentprojects.Items.Add(a0.oldproject(x1))

@@ -503,7 +503,7 @@ Public Class d3_dtadd
             ' and need 2*2+2 = 6 quotes.
             If Len(line(1)) - Len(Replace(line(1), Chr(39), "")) <> (2 * ntot + 2) Then nqt1 = 0
         End If
-        If nqt1 = 2 Then
+        If nqt2 = 1 Then
             ntot = UBound(Split(line(1), dlm))
             If Len(line(1)) - Len(Replace(line(1), Chr(34), "")) <> (2 * ntot + 2) Then nqt2 = 0
         End If

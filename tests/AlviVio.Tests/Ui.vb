@@ -80,8 +80,6 @@ Public Module Ui
                 For Each f In Application.OpenForms.Cast(Of Form).Concat(defaults).Where(Function(x) x IsNot Nothing).ToList()
                     f.Dispose()
                 Next
-                GC.Collect()
-                GC.WaitForPendingFinalizers()
             End Sub)
         invoker.BeginInvoke(Sub() Application.ExitThread())
     End Sub
