@@ -16,6 +16,7 @@ Friend Module Session
     Public Sub Behind()
         Started()
         If [Get](Function() Forms.MainFrame.Visible) Then Return
+        Assert.True(Until(Function() Forms.a0.wbterm.Document IsNot Nothing), "the terms page did not load")
         Answers.Enqueue(DialogResult.Cancel) '首次运行时问是否安装所有 R 包
         Run(Sub()
                 With Forms.a0

@@ -16,4 +16,115 @@ Public Class SessionTests
                 Assert.True(Forms.a0.wrtRfunc)
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub MenuItemSMeCallsThatMethodOfMainFrame()
+        BehindSettled()
+        Run(Sub()
+                Dim item = CType(GetField(Forms.MainFrame, "menuObj")(0).DropDownItems("S_Me_newproject"), ToolStripMenuItem)
+                item.PerformClick()
+                Assert.True(Forms.a1_newproject.Visible)
+                Forms.a1_newproject.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RunRprogramReturnsRsExitCodeWithTheLogBesideTheScript()
+        BehindSettled()
+        Dim d As String = NewDir("runr")
+        File.WriteAllText(Path.Combine(d, "ok.R"), "x <- 6 * 7" & vbLf & "print(x)" & vbLf)
+        File.WriteAllText(Path.Combine(d, "bad.R"), "stop(""broken on purpose"")" & vbLf)
+        Run(Sub()
+                Dim keep As String = Forms.a0.wkpath
+                Forms.a0.wkpath = d
+                Assert.Equal(0, Forms.MainFrame.runRprogram(Path.Combine(d, "ok.R"), False))
+                Assert.NotEqual(0, Forms.MainFrame.runRprogram(Path.Combine(d, "bad.R"), False))
+                Forms.a0.wkpath = keep
+            End Sub)
+        Assert.Contains("[1] 42", File.ReadAllText(Path.Combine(d, "ok.log")))
+        Assert.Contains("broken on purpose", File.ReadAllText(Path.Combine(d, "bad.log")))
+    End Sub
+
+    <Fact>
+    Public Sub ChkSSIDAsksTheServiceOnlyAfterThirtyMinutesAndKeepsTheSession()
+        BehindSettled()
+        Dim t0 As Date = Now.AddMinutes(-31)
+        Run(Sub()
+                Forms.a0.newinstall = 0
+                Forms.a0.lastChkTime = Now.AddMinutes(-10)
+                Forms.a0.ChkSSID()
+                Assert.DoesNotContain("p=chkss", Forms.a0.wbgetDTMG.Url.ToString)
+                Forms.a0.lastChkTime = t0
+                Forms.a0.ChkSSID()
+            End Sub)
+        Assert.True(Until(Function() Forms.a0.lastChkTime > t0))
+        Run(Sub()
+                Assert.Contains("p=chkss", Forms.a0.wbgetDTMG.Url.ToString)
+                Assert.False(Forms.a0.IsDisposed)
+                Assert.True(Forms.MainFrame.Visible)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NewerVersionShowsTheUpdateDialogAndCancelKeepsTheSession()
+        BehindSettled()
+        Dim shown As String = Nothing
+        Run(Sub()
+                Forms.a0.empowerDate = "2099-12-31"
+                OnDialog = Function(f)
+                               Dim u = TryCast(f, Global.AlviVio.a0_updateMe)
+                               If u Is Nothing Then Return False
+                               shown = u.txtversion.Text
+                               u.Cancel_Button.PerformClick()
+                               Return True
+                           End Function
+                Forms.a0.UpdateEmpower()
+                OnDialog = Nothing
+                Forms.a0.empowerDate = Forms.a0.myVerDate
+                Assert.False(Forms.a0.IsDisposed)
+            End Sub)
+        Assert.Contains("新版本 (产生于 2099-12-31) 已发布", shown)
+        Assert.Contains("你要更新到新版本吗？", shown)
+    End Sub
+
+    <Fact>
+    Public Sub StartWithoutTheRFolderStopsWithAMessageAndFetchesNothing()
+        BehindSettled()
+        Run(Sub()
+                Dim url = Forms.a0.wbgetDTMG.Url, rterm = Forms.a0.sasexename
+                Forms.a0.RdefaultVersion = "R999"
+                Messages.Clear()
+                CallPriv(Forms.a0, "Btnstart_Click", Forms.a0.btnstart, EventArgs.Empty)
+                Forms.a0.RdefaultVersion = "R422"
+                Forms.a0.sasexename = rterm
+                Assert.Equal({"R not installed correctly!", "R not installed successfully!"}, Messages.ToArray())
+                Assert.Equal(url, Forms.a0.wbgetDTMG.Url)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FirstRunOffersRPackagesAndRunsTheInstallBatchThroughTheShell()
+        BehindSettled()
+        Dim log As String = RecordShell("installpkgs")
+        Try
+            Run(Sub()
+                    Forms.a0.newinstall = 1
+                    Messages.Clear()
+                    Answers.Enqueue(DialogResult.OK)
+                    Global.AlviVio.allsubs.getDTMG()
+                End Sub)
+            Assert.True(Until(Function() ReadLog(log).Contains("rc "), 60), "the install batch did not run: " & ReadLog(log))
+        Finally
+            StopRecordShell(log)
+            Run(Sub() Forms.a0.newinstall = 0)
+        End Try
+        Dim msd As String = [Get](Function() Forms.a0.msdpath)
+        Assert.Contains("Install all R packages now?", Messages)
+        Assert.Equal("source(""http://127.0.0.1:8631/alvivio/R/R422/installPackages.R"")", File.ReadAllText(Path.Combine(msd, "installPackage.R")).Trim())
+        Assert.Equal(msd & "\R422\bin\x64\Rscript " & msd & "\installPackage.R", File.ReadAllText(Path.Combine(msd, "installPackages.bat")).Trim())
+        Dim rec As String = ReadLog(log)
+        Assert.Contains("open " & msd & "\installPackages.bat", rec)
+        Assert.Contains("installPackages.R", rec.Substring(rec.IndexOf("open ")))
+        Assert.DoesNotContain("rc 0", rec)
+    End Sub
 End Class
