@@ -44,12 +44,21 @@ Public Module Ui
     End Sub
 
     Private ReadOnly seen As New HashSet(Of Form)
+    '隐藏的窗体再次出现时要重新回答 (同一个对话框可能在两次计时之间隐藏又出现)
+    Private Sub Hidden(sender As Object, e As EventArgs)
+        If Not CType(sender, Form).Visible Then seen.Remove(sender)
+    End Sub
+    Private Sub See(f As Form)
+        seen.Add(f)
+        RemoveHandler f.VisibleChanged, AddressOf Hidden
+        AddHandler f.VisibleChanged, AddressOf Hidden
+    End Sub
     Private Sub Answer(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Visible Then seen.Remove(f)
             If Not f.Visible OrElse seen.Contains(f) Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
-                seen.Add(f)
+                See(f)
                 Dim txt As String = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                 Dim buttons As MessageBoxButtons = f.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                 Messages.Add(txt)
@@ -57,7 +66,7 @@ Public Module Ui
                 '消息框在计时器事件之外关闭, 以免关闭时引起的新消息框无人回答
                 f.BeginInvoke(Sub() f.DialogResult = want)
             ElseIf f.Modal AndAlso OnDialog IsNot Nothing Then
-                seen.Add(f)
+                See(f)
                 Dim handler = OnDialog
                 '处理出错时写出错误并关闭对话框, 以免测试停在它上面
                 f.BeginInvoke(Sub()
