@@ -93,4 +93,21 @@ Public Class DataStepTests
         Assert.Equal(26, rows.Length)
         Assert.Equal("25" & vbTab & "70" & vbTab & "1" & vbTab & "2" & vbTab & "88" & vbTab & "D", rows.Last)
     End Sub
+
+    <Fact>
+    Public Sub MergeByIdAddsTheVariablesOfAnotherFile()
+        Dim labs As String = Path.Combine(NewDir("merge"), "labs.csv")
+        File.WriteAllText(labs, "ID,HB" & vbCrLf & "1,12.5" & vbCrLf & "2,13.1" & vbCrLf)
+        Dim f = CType(OpenStep("U_32_d3_dtadd"), Global.AlviVio.d3_dtadd)
+        Run(Sub()
+                AnswerFile(Forms.MainFrame.OpenFileDialog1, labs)
+                CallPriv(f, "btnbrowstothdata_Click", Nothing, EventArgs.Empty)
+                f.cbxid.Text = "ID"
+                CallPriv(f, "btnOK_Click", Nothing, EventArgs.Empty)
+            End Sub)
+        Dim rows = Output("data_update")
+        Assert.Equal(25, rows.Length)
+        Assert.Equal({"ID" & vbTab & "AGE" & vbTab & "SEX" & vbTab & "GROUP" & vbTab & "SCORE" & vbTab & "CITY" & vbTab & "HB",
+                      "1" & vbTab & "21.5" & vbTab & "2" & vbTab & "2" & vbTab & "57.1" & vbTab & "B" & vbTab & "12.5"}, rows.Take(2))
+    End Sub
 End Class
