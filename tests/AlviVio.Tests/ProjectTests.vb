@@ -532,6 +532,37 @@ Public Class ProjectTests
         Assert.Equal("1 变量被引入!" & vbCrLf & "下列变量已存在，没有再被引入: SEX", Messages(0))
     End Sub
 
+    '导入变量注解: 计数格式与分块格式 (readvlbl, vlblstring2vtxt)
+    <Fact>
+    Public Sub ImportVariableLabelsSetsLabelsAndValueCodes()
+        Open()
+        Dim d As String = NewDir("importvlbl")
+        File.WriteAllText(Fn(d, "count.txt"), "2" & vbCrLf & "sex" & vbTab & "Gender" & vbTab & "1=Man|2=Woman" & vbCrLf & "AGE" & vbTab & "Age ""years""" & vbCrLf & "CITY" & vbTab & "never read" & vbCrLf, Gbk)
+        File.WriteAllText(Fn(d, "block.txt"), "Name" & vbTab & "Code" & vbTab & "Label" & vbCrLf & "GROUP" & vbTab & vbTab & "Study arm" & vbCrLf &
+                          vbTab & "1" & vbTab & "Placebo" & vbCrLf & vbTab & "2" & vbTab & "Low=dose" & vbCrLf & vbTab & "3" & vbTab & "High" & vbCrLf, Gbk)
+        Messages.Clear()
+        For Each f As String In {"count.txt", "block.txt"}
+            Run(Sub()
+                    OnDialog = PickFile(Fn(d, f))
+                    Try
+                        Forms.MainFrame.importvlbl()
+                    Finally
+                        OnDialog = Nothing
+                    End Try
+                End Sub)
+        Next
+        Run(Sub()
+                With Forms.a0
+                    Assert.Equal(Project.Vtxt("SEX", 2, "1" & vbTab & "2", "(num)", "Gender", "Man" & vbTab & "Woman"), .vtxt(3))
+                    Assert.Equal(Project.Vtxt("AGE", 0, "", "(num)", "Age  years ", ""), .vtxt(2))
+                    Assert.Equal(Project.Vtxt("CITY", 3, "A" & vbTab & "B" & vbTab & "C", "$(char)", "CITY", "A" & vbTab & "B" & vbTab & "C"), .vtxt(6))
+                    Assert.Equal(Project.Vtxt("GROUP", 3, "1" & vbTab & "2" & vbTab & "3", "(num)", "Study arm", "Placebo" & vbTab & "Low=dose" & vbTab & "High"), .vtxt(4))
+                End With
+                Assert.Equal("Gender", Forms.MainFrame.varvw.Items(2).SubItems(3).Text)
+            End Sub)
+        Assert.Equal({"变量取值编码与注解更新成功", "变量取值编码与注解更新成功"}, Messages)
+    End Sub
+
     '项目面板: 名称 (无效时还原), 说明, 数据目录 (须有 <ssdname>.Rdata)
     <Fact>
     Public Sub ProjectPanelEditsNameDescriptionAndDataFolder()
