@@ -127,4 +127,31 @@ Public Class SessionTests
         Assert.Contains("installPackages.R", rec.Substring(rec.IndexOf("open ")))
         Assert.DoesNotContain("rc 0", rec)
     End Sub
+
+    '关闭 MainFrame: 改过的项目问是否保存, No 不保存, 向服务注销 (p=logout), 其回复使 a0 关闭; 测试拦下这次关闭, 以便其余测试继续用这个会话
+    <Fact>
+    Public Sub ClosingMainFrameWithNoLogsOutAndA0Closes()
+        Project.Open()
+        Dim before = File.ReadAllBytes(Project.Ini)
+        Dim closing As String = Nothing
+        Dim keep As FormClosingEventHandler = Sub(s, e)
+                                                  closing = Forms.a0.wblogin.Url.ToString
+                                                  e.Cancel = True
+                                              End Sub
+        Run(Sub()
+                AddHandler Forms.a0.FormClosing, keep
+                Forms.MainFrame.txtprojdesp.Text = "Changed"
+                Messages.Clear()
+                Answers.Enqueue(DialogResult.No)
+                Forms.MainFrame.Close()
+            End Sub)
+        Try
+            Assert.True(Until(Function() closing IsNot Nothing), "a0 did not close on the logout reply")
+        Finally
+            Run(Sub() RemoveHandler Forms.a0.FormClosing, keep)
+        End Try
+        Assert.Equal({"你要保存项目吗？"}, Messages.ToArray())
+        Assert.Contains("p=logout", closing)
+        Assert.Equal(before, File.ReadAllBytes(Project.Ini))
+    End Sub
 End Class
