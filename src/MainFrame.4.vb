@@ -20,7 +20,6 @@ Partial Public Class MainFrame
         SplitContainer2.Panel1.Controls.Add(formObj)
         formObj.Visible = True
         Dim curName As String = formObj.name.ToString.Trim
-        SplitContainer2.Panel1.Controls.Add(formObj)
         SplitContainer2.Panel1.AutoScroll = True
 
         formObj.autosize = False
