@@ -193,27 +193,22 @@ Public Class TableTests
         Run(Sub()
                 Dim f = OpenTable(Layout)
                 Dim m = RightClick(f, f.cbxpopslt, "cbxpopslt_mouseRclick")
+                'AGE >= 30, 前面是 bracket 框的文字
+                Dim ageFrom30 = Sub(bracket As String) OnNextDialog(Sub(d As cond_range)
+                                                                        PickVar(d.lstvars, "AGE")
+                                                                        d.btnvar1.PerformClick()
+                                                                        d.txtc11.Text = "30"
+                                                                        d.cbxvar1.Text = bracket
+                                                                        d.OK_Button.PerformClick()
+                                                                    End Sub)
                 Assert.Equal({"输入条件：", "变量是否缺失", "变量取值范围", "两变量比较"}, m.Items.Cast(Of ToolStripItem).Select(Function(x) x.Text.Trim).ToArray())
                 '括号不配对: 提示, 条件为空
-                OnNextDialog(Sub(d As cond_range)
-                                 PickVar(d.lstvars, "AGE")
-                                 d.btnvar1.PerformClick()
-                                 d.txtc11.Text = "30"
-                                 d.cbxvar1.Text = "("
-                                 d.OK_Button.PerformClick()
-                             End Sub)
+                ageFrom30("(")
                 Click(m, "变量取值范围")
                 Assert.Equal("", f.cbxpopslt.Text)
                 Assert.Equal({"左刮号与右刮号不相称！"}, Messages.ToArray())
-                Forms.cond_range.Dispose() '测试的界面线程只应答一个对话框窗体一次: 再开用新的窗体
                 '取值范围: AGE >= 30, 缺失值除外
-                OnNextDialog(Sub(d As cond_range)
-                                 PickVar(d.lstvars, "AGE")
-                                 d.btnvar1.PerformClick()
-                                 d.txtc11.Text = "30"
-                                 d.cbxvar1.Text = " "
-                                 d.OK_Button.PerformClick()
-                             End Sub)
+                ageFrom30(" ")
                 Click(RightClick(f, f.cbxpopslt, "cbxpopslt_mouseRclick"), "变量取值范围")
                 Assert.Equal("(!is.na(AGE) & (AGE>=30))", f.cbxpopslt.Text)
                 '是否缺失: AGE 不缺失 或 SCORE 缺失

@@ -55,7 +55,6 @@ Public Module Ui
     End Sub
     Private Sub Answer(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Visible Then seen.Remove(f)
             If Not f.Visible OrElse seen.Contains(f) Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
                 See(f)

@@ -23,10 +23,8 @@ Public Class WebToolsTests
         Run(Sub() Forms.webtools.wb.Navigate(Forms.a0.wb3w & "?p=webtpost&ss=" & Uri.EscapeDataString(ss) & "&x=" & Uri.EscapeDataString(x)))
     End Sub
 
-    <Fact>
-    Public Sub WebToolWritesItsRCodeRunsItAndListsTheOutputs()
-        BehindSettled()
-        Dim d As String = NewDir("webtools")
+    '网络工具在目录 d 的项目 p 中 (登录之后) 运行 body, 之后还原 a0 并关闭网络工具
+    Private Shared Sub InWebtools(d As String, body As Action)
         Dim keep As String() = [Get](Function() {Forms.a0.wkpath, Forms.a0.projname, Forms.a0.markch})
         Run(Sub()
                 SignedInMarkch()
@@ -34,23 +32,7 @@ Public Class WebToolsTests
                 Forms.a0.projname = "p"
             End Sub)
         Try
-            Dim ss As String = OpenWebtools()
-            Assert.Contains("p=webtools&ss=", [Get](Function() Forms.webtools.wb.Url.ToString))
-            Submit(ss, "1 2 3 4 5")
-            Assert.True(Until(Function() Forms.webtools.menuOutFiles.DropDownItems.Count > 0, 60), "no outputs listed")
-            Dim outDir As String = Path.Combine(d, "p_wbtools", "webtool")
-            Run(Sub()
-                    Dim listed = Forms.webtools.menuOutFiles.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList()
-                    Assert.Contains("webtool.R", listed)
-                    Assert.Contains("webtool.log", listed)
-                    Assert.Contains("webtool.txt", listed)
-                    Assert.Contains(":701", Forms.a0.tabl)
-                End Sub)
-            Dim txt As String = File.ReadAllText(Path.Combine(outDir, "webtool.txt"))
-            Assert.Contains("n = 5", txt)
-            Assert.Matches("Mean[^\n]*\n[^\n]*\b3\b", txt)
-            Assert.True(Until(Function() Forms.webtools.wb.Url.ToString.EndsWith("webtool_menu.htm")))
-            Assert.Contains("<h1>描述统计 (descriptive statistics)</h1>", File.ReadAllText(Path.Combine(outDir, "webtool_menu.htm"), System.Text.Encoding.GetEncoding(936)))
+            body()
         Finally
             Run(Sub()
                     Forms.a0.wkpath = keep(0)
@@ -62,49 +44,61 @@ Public Class WebToolsTests
     End Sub
 
     <Fact>
+    Public Sub WebToolWritesItsRCodeRunsItAndListsTheOutputs()
+        BehindSettled()
+        Dim d As String = NewDir("webtools")
+        InWebtools(d, Sub()
+                Dim ss As String = OpenWebtools()
+                Assert.Contains("p=webtools&ss=", [Get](Function() Forms.webtools.wb.Url.ToString))
+                Submit(ss, "1 2 3 4 5")
+                Assert.True(Until(Function() Forms.webtools.menuOutFiles.DropDownItems.Count > 0, 60), "no outputs listed")
+                Dim outDir As String = Path.Combine(d, "p_wbtools", "webtool")
+                Run(Sub()
+                        Dim listed = Forms.webtools.menuOutFiles.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList()
+                        Assert.Contains("webtool.R", listed)
+                        Assert.Contains("webtool.log", listed)
+                        Assert.Contains("webtool.txt", listed)
+                        Assert.Contains(":701", Forms.a0.tabl)
+                    End Sub)
+                Dim txt As String = File.ReadAllText(Path.Combine(outDir, "webtool.txt"))
+                Assert.Contains("n = 5", txt)
+                Assert.Matches("Mean[^\n]*\n[^\n]*\b3\b", txt)
+                Assert.True(Until(Function() Forms.webtools.wb.Url.ToString.EndsWith("webtool_menu.htm")))
+                Assert.Contains("<h1>描述统计 (descriptive statistics)</h1>", File.ReadAllText(Path.Combine(outDir, "webtool_menu.htm"), System.Text.Encoding.GetEncoding(936)))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub WebToolRefusesARepliedCodeOfAnotherSessionOrWithoutSignInAndAsksBeforeOverwriting()
         BehindSettled()
         Dim d As String = NewDir("webtools2")
-        Dim keep As String() = [Get](Function() {Forms.a0.wkpath, Forms.a0.projname, Forms.a0.markch})
-        Run(Sub()
-                SignedInMarkch()
-                Forms.a0.wkpath = d
-                Forms.a0.projname = "p"
-            End Sub)
         Dim outR As String = Path.Combine(d, "p_wbtools", "webtool", "webtool.R")
-        Try
-            Dim ss As String = OpenWebtools()
-            '另一个会话 (ssid 2) 的回复
-            Dim other As String = [Get](Function() Global.AlviVio.allsubs.transEmailPassword("1>>CH>>701>>>>2>>x", 31))
-            Messages.Clear()
-            Submit(other, "1 2")
-            Assert.True(Until(Function() Messages.Count > 0))
-            Assert.Equal("Error code: 3", Messages(0))
-            Assert.False(File.Exists(outR))
-            '没有登录所置的 markch: 回复无法解读
-            Run(Sub() Forms.a0.markch = "")
-            Messages.Clear()
-            Submit(ss, "1 2")
-            Assert.True(Until(Function() Messages.Count > 0))
-            Assert.Equal("Error code: 2", Messages(0))
-            Assert.False(File.Exists(outR))
-            '已有输出时问是否覆盖, 答 No 则不写不跑
-            Run(Sub() SignedInMarkch())
-            Directory.CreateDirectory(Path.GetDirectoryName(outR))
-            File.WriteAllText(outR, "# mine")
-            Messages.Clear()
-            Answers.Enqueue(DialogResult.No)
-            Submit(ss, "1 2")
-            Assert.True(Until(Function() Messages.Count > 1))
-            Assert.Equal({"R程序文件与结果输出文件已存在，你要覆盖它们吗？", "Error code: 6"}, Messages.ToArray())
-            Assert.Equal("# mine", File.ReadAllText(outR))
-        Finally
-            Run(Sub()
-                    Forms.a0.wkpath = keep(0)
-                    Forms.a0.projname = keep(1)
-                    Forms.a0.markch = keep(2)
-                    Forms.webtools.Close()
-                End Sub)
-        End Try
+        InWebtools(d, Sub()
+                Dim ss As String = OpenWebtools()
+                '另一个会话 (ssid 2) 的回复
+                Dim other As String = [Get](Function() Global.AlviVio.allsubs.transEmailPassword("1>>CH>>701>>>>2>>x", 31))
+                Messages.Clear()
+                Submit(other, "1 2")
+                Assert.True(Until(Function() Messages.Count > 0))
+                Assert.Equal("Error code: 3", Messages(0))
+                Assert.False(File.Exists(outR))
+                '没有登录所置的 markch: 回复无法解读
+                Run(Sub() Forms.a0.markch = "")
+                Messages.Clear()
+                Submit(ss, "1 2")
+                Assert.True(Until(Function() Messages.Count > 0))
+                Assert.Equal("Error code: 2", Messages(0))
+                Assert.False(File.Exists(outR))
+                '已有输出时问是否覆盖, 答 No 则不写不跑
+                Run(Sub() SignedInMarkch())
+                Directory.CreateDirectory(Path.GetDirectoryName(outR))
+                File.WriteAllText(outR, "# mine")
+                Messages.Clear()
+                Answers.Enqueue(DialogResult.No)
+                Submit(ss, "1 2")
+                Assert.True(Until(Function() Messages.Count > 1))
+                Assert.Equal({"R程序文件与结果输出文件已存在，你要覆盖它们吗？", "Error code: 6"}, Messages.ToArray())
+                Assert.Equal("# mine", File.ReadAllText(outR))
+            End Sub)
     End Sub
 End Class
