@@ -678,7 +678,7 @@ Public Class a0
                     lastChkTime = Now()
                 End If
             End If
-            If newinstall = 1 Then installRpkgs()
+            If newinstall = 1 Then newinstall = 0 : installRpkgs()
         End If
 
     End Sub

@@ -671,11 +671,12 @@ Public Class dlm2Data
         ToolTip1.Hide(lsttxtline)
     End Sub
 
+    ' The hints show below the list, off the pointer: under the pointer the list would lose the hover and show them again.
     Private Sub lsttxtline_mouseEnter(sender As Object, e As EventArgs) Handles lsttxtline.MouseEnter
         If lsttxtline.Items.Count = 0 Then
-            ToolTip1.Show("复制并粘贴文本", lsttxtline)
+            ToolTip1.Show("复制并粘贴文本", lsttxtline, 0, lsttxtline.Height)
         ElseIf lvw.Columns.Count = 0 Then
-            ToolTip1.Show("选择一行做为变量名，第一行数据/最后一行数据，右击进入菜单", lsttxtline)
+            ToolTip1.Show("选择一行做为变量名，第一行数据/最后一行数据，右击进入菜单", lsttxtline, 0, lsttxtline.Height)
         End If
     End Sub
     Private Sub lvw_mouseLeave(sender As Object, e As EventArgs) Handles lvw.MouseLeave
@@ -684,13 +685,13 @@ Public Class dlm2Data
 
     Private Sub lvw_mouseEnter(sender As Object, e As EventArgs) Handles lvw.MouseEnter
         If lsttxtline.Items.Count = 0 Then
-            ToolTip1.Show("复制并粘贴文本到左边，从文本中读取数据", lvw)
+            ToolTip1.Show("复制并粘贴文本到左边，从文本中读取数据", lvw, 0, lvw.Height)
         ElseIf lvw.Columns.Count = 0 Then
-            ToolTip1.Show("在左边选择变量名行，或数据开始行，从文本中读取数据", lvw)
+            ToolTip1.Show("在左边选择变量名行，或数据开始行，从文本中读取数据", lvw, 0, lvw.Height)
         ElseIf lvw.Items.Count = 0 Then
-            ToolTip1.Show("在左边选择数据开始行，从文本中读取数据", lvw)
+            ToolTip1.Show("在左边选择数据开始行，从文本中读取数据", lvw, 0, lvw.Height)
         Else
-            ToolTip1.Show("选择数据结束行，右击取消读取数据", lvw)
+            ToolTip1.Show("选择数据结束行，右击取消读取数据", lvw, 0, lvw.Height)
         End If
 
     End Sub

@@ -893,7 +893,7 @@ Public Class viewVariables
             contextmenu1.Items.Add(New ToolStripSeparator)
 
             If SelectedIndices.Count = 1 Then
-                If vtype = 1 Then
+                If vtype >= 1 Then
                     contextmenu1.Items.Add("显示/隐藏编码", Nothing,
                         Sub() showVarCCode())
                 End If

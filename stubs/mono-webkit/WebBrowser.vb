@@ -153,8 +153,12 @@ Namespace Mono.WebKit
         End Sub
 
         Public Sub Reload() Implements INavigation.Reload
-            ' Mono's Control.OnEnabledChanged calls Refresh, so every modal dialog would reload the page; only the program's own Refresh does
-            If New Diagnostics.StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "OnEnabledChanged") Then Return
+            ' Mono's Control.OnEnabledChanged calls Refresh, so every modal dialog would reload the page; only the program's own Refresh does.
+            ' Refresh has dropped the WebBrowser's document: the page stays, so it is readable again at once, as in a browser.
+            If New Diagnostics.StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "OnEnabledChanged") Then
+                GetType(WebBrowserBase).GetField("documentReady", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(host, True)
+                Return
+            End If
             If PageUrl IsNot Nothing Then Navigate(PageUrl, False)
         End Sub
 
@@ -222,9 +226,10 @@ Namespace Mono.WebKit
 
         Private Sub RaiseLoadFinished(url As String)
             If loadFinished IsNot Nothing Then loadFinished(Me, New LoadFinishedEventArgs(url))
-            ' as in a browser, a page with a new title raises DocumentTitleChanged (Mono's WebBrowser never does)
+            ' as in a browser, a page with a new title raises DocumentTitleChanged (Mono's WebBrowser never does), once the
+            ' WebBrowser has made its document: DocumentTitle reads only a document that Document has made
             Dim title As String = doc.Title
-            If title <> lastTitle AndAlso host IsNot Nothing Then
+            If title <> lastTitle AndAlso host IsNot Nothing AndAlso CType(host, Global.System.Windows.Forms.WebBrowser).Document IsNot Nothing Then
                 lastTitle = title
                 host.GetType().GetMethod("OnDocumentTitleChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(host, {EventArgs.Empty})
             End If

@@ -27,7 +27,8 @@ Public Class DataBookTests
                     f.txtdesp.Text = "Visits and labs"
                     f.btnRun.PerformClick()
                 End Sub)
-            Assert.True(Until(Function() ReadLog(log).Contains("open " & pjfn)), "the book was not opened: " & ReadLog(log))
+            '外壳替身如实报告这个 Windows 路径 (其中的 "\d" "\a" 等不是转义)
+            Assert.True(Until(Function() ReadLog(log).Contains("xdg-open stand-in: not opened: " & pjfn)), "the book was not opened: " & ReadLog(log))
         Finally
             StopRecordShell(log)
             Run(Sub() Forms.databook.Close())

@@ -184,8 +184,19 @@ Public Class ProjectTests
                 f.txtprojname.Text = "PASTED"
                 CallPriv(f, "btncreate_Click", Nothing, EventArgs.Empty)
                 Clipboard.SetText("X" & vbTab & "Y" & vbCrLf & "1" & vbTab & "a" & vbCrLf & "2" & vbTab & "b" & vbCrLf & "3" & vbTab & "b")
+            End Sub)
+        '指针在列表上时粘贴 (列表的右键菜单): 提示不在指针下, 列表不反复失去又得到指针 (Mono 下曾因此卡住)
+        Dim enters As Integer = 0
+        Run(Sub()
                 Dim g = Forms.dlm2Data
-                CallPriv(g, "menuPaste_Click", Nothing, EventArgs.Empty)
+                AddHandler g.lsttxtline.MouseEnter, Sub() enters += 1
+                Cursor.Position = g.lsttxtline.PointToScreen(New Drawing.Point(20, 20))
+                g.pasteText()
+            End Sub)
+        Threading.Thread.Sleep(1000)
+        Assert.InRange([Get](Function() enters), 1, 2)
+        Run(Sub()
+                Dim g = Forms.dlm2Data
                 Assert.Equal(4, g.lsttxtline.Items.Count)
                 g.lsttxtline.SelectedIndex = 0
                 g.setvarname()

@@ -28,6 +28,15 @@ Public Class SessionTests
             End Sub)
     End Sub
 
+    '起始页 (p=page0) 的链接 "新建项目": 页面标题 createNew 打开新建项目
+    <Fact>
+    Public Sub StartPageLinkCreateNewOpensTheNewProjectDialog()
+        BehindSettled()
+        Run(Sub() Forms.MainFrame.wb.Navigate(Forms.a0.wb3w & "?p=page0&sr=CH&go=createNew"))
+        Assert.True(Until(Function() Forms.a1_newproject.Visible), "a1_newproject did not open")
+        Run(Sub() Forms.a1_newproject.Close())
+    End Sub
+
     <Fact>
     Public Sub RunRprogramReturnsRsExitCodeWithTheLogBesideTheScript()
         BehindSettled()
@@ -48,12 +57,14 @@ Public Class SessionTests
     <Fact>
     Public Sub ChkSSIDAsksTheServiceOnlyAfterThirtyMinutesAndKeepsTheSession()
         BehindSettled()
-        Dim t0 As Date = Now.AddMinutes(-31)
+        Dim t0 As Date = Now.AddMinutes(-31), t1 As Date = Now.AddMinutes(-10)
         Run(Sub()
-                Forms.a0.newinstall = 0
-                Forms.a0.lastChkTime = Now.AddMinutes(-10)
+                Forms.a0.lastChkTime = t1
                 Forms.a0.ChkSSID()
-                Assert.DoesNotContain("p=chkss", Forms.a0.wbgetDTMG.Url.ToString)
+            End Sub)
+        Threading.Thread.Sleep(1000)
+        Run(Sub()
+                Assert.Equal(t1, Forms.a0.lastChkTime)
                 Forms.a0.lastChkTime = t0
                 Forms.a0.ChkSSID()
             End Sub)
@@ -65,8 +76,9 @@ Public Class SessionTests
             End Sub)
     End Sub
 
+    '开始运行时宣布了新版本: 更新对话框, 取消后照常开始 (条款页的文档在对话框之后仍可写)
     <Fact>
-    Public Sub NewerVersionShowsTheUpdateDialogAndCancelKeepsTheSession()
+    Public Sub NewerVersionShowsTheUpdateDialogAndCancelGoesOnWithTheStart()
         BehindSettled()
         Dim shown As String = Nothing
         Run(Sub()
@@ -78,13 +90,19 @@ Public Class SessionTests
                                u.Cancel_Button.PerformClick()
                                Return True
                            End Function
-                Forms.a0.UpdateEmpower()
-                OnDialog = Nothing
-                Forms.a0.empowerDate = Forms.a0.myVerDate
+                Try
+                    CallPriv(Forms.a0, "Btnstart_Click", Forms.a0.btnstart, EventArgs.Empty)
+                Finally
+                    OnDialog = Nothing
+                    Forms.a0.empowerDate = Forms.a0.myVerDate
+                End Try
                 Assert.False(Forms.a0.IsDisposed)
+                Assert.Contains("下载统计分析模块", Forms.a0.wbterm.DocumentText)
             End Sub)
         Assert.Contains("新版本 (产生于 2099-12-31) 已发布", shown)
         Assert.Contains("你要更新到新版本吗？", shown)
+        Assert.DoesNotContain("2000-00-00", shown)
+        Assert.True(Until(Function() Forms.a0.wbgetDTMG.Url.ToString.Contains("p=empowerRDTMG") AndAlso Forms.MainFrame.Visible))
     End Sub
 
     <Fact>
@@ -116,10 +134,17 @@ Public Class SessionTests
             Assert.True(Until(Function() ReadLog(log).Contains("rc "), 60), "the install batch did not run: " & ReadLog(log))
         Finally
             StopRecordShell(log)
-            Run(Sub() Forms.a0.newinstall = 0)
         End Try
+        Assert.Equal({"Install all R packages now?"}, Messages.ToArray())
+        '只问一次: 之后的会话检查 (p=chkss) 的回复不再问
+        Dim t0 As Date = Now.AddMinutes(-31)
+        Run(Sub()
+                Forms.a0.lastChkTime = t0
+                Forms.a0.ChkSSID()
+            End Sub)
+        Assert.True(Until(Function() Forms.a0.lastChkTime > t0))
+        Assert.Equal({"Install all R packages now?"}, Messages.ToArray())
         Dim msd As String = [Get](Function() Forms.a0.msdpath)
-        Assert.Contains("Install all R packages now?", Messages)
         Assert.Equal("source(""http://127.0.0.1:8631/alvivio/R/R422/installPackages.R"")", File.ReadAllText(Path.Combine(msd, "installPackage.R")).Trim())
         Assert.Equal(msd & "\R422\bin\x64\Rscript " & msd & "\installPackage.R", File.ReadAllText(Path.Combine(msd, "installPackages.bat")).Trim())
         Dim rec As String = ReadLog(log)

@@ -434,11 +434,18 @@ Public Class TableTests
             "m <- tapply(d$SCORE, slt.0, mean)",
             "writeLines(c(sub('<pre.*', '', readLines('GRAPH1.html')[1]), paste0('<pre id=""means"">', paste(names(m), format(m), collapse = ' '), '</pre>'),",
             "  readLines('GRAPH1.html')[-1]), 'GRAPH1.html')", ""}))
-        Run(Sub() Forms.MainFrame.wb.Navigate(html))
+        '目录树中表的输出 GRAPH1.html: 页面显示在 MainFrame.wb
+        Run(Sub()
+                Dim t = Forms.MainFrame.trvw.Nodes.Add("GRAPH1")
+                t.Nodes.Add("GRAPH1.R")
+                Forms.MainFrame.trvw.SelectedNode = t.Nodes.Add("GRAPH1.html")
+            End Sub)
         Assert.True(Until(Function() Forms.MainFrame.wb.Url IsNot Nothing AndAlso Forms.MainFrame.wb.Url.LocalPath = html AndAlso Forms.MainFrame.wb.Document IsNot Nothing))
         Dim rcode = Path.Combine(d, "GRAPH1.R")
-        '存为第一组 (页面上所选的点), 更新图形: 程序的点选部分改写, R 重算
+        '存为第一组 (页面上所选的点), 先不更新图形; 再存一次 (对话框之后页面仍可读), 更新图形: 程序的点选部分改写, R 重算
         Run(Sub()
+                Answers.Enqueue(DialogResult.No)
+                CallPriv(Forms.MainFrame, "save2group1_Click", Nothing, EventArgs.Empty)
                 Answers.Enqueue(DialogResult.Yes)
                 CallPriv(Forms.MainFrame, "save2group1_Click", Nothing, EventArgs.Empty)
             End Sub)

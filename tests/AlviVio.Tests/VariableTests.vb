@@ -72,7 +72,8 @@ Public Class VariableTests
                 v.unHideAllVars()
                 Assert.Equal({"ID", "SEX", "GROUP", "SCORE", "CITY", "AGE"}, Texts(v, 2))
                 Pick("SEX")
-                v.showVarCCode()
+                '一个分类变量的右键菜单: 显示/隐藏编码
+                Click(RightClick(v, v, "lstvar_mouseRclick"), "显示/隐藏编码")
                 Assert.Equal({"ID", "SEX", "    1", "    2", "GROUP"}, Texts(v, 2).Take(5))
                 Assert.Equal("    Female", v.Items(3).SubItems(3).Text)
             End Sub)
@@ -465,10 +466,11 @@ Public Class VariableTests
 
     '========== 13. 预测值与残差
 
+    '表 575 的设置, X 列表是普通的 (没有平滑项一列: sxf 空, 同 winput)
     Private Shared Function Vset575(y As String, dist As String, x As String, byvar As String, bc As String, lambda As String) As String
         Dim f(33) As String
         For k = 0 To 33 : f(k) = "" : Next
-        f(0) = y : f(1) = dist : f(3) = x : f(5) = byvar : f(6) = lambda : f(15) = bc : f(25) = "0" : f(33) = "0"
+        f(0) = y : f(1) = dist : f(3) = x : f(5) = byvar : f(6) = lambda : f(15) = bc : f(25) = "" : f(33) = "0"
         Return String.Join(ChrW(0), f)
     End Function
 
@@ -500,7 +502,7 @@ Public Class VariableTests
                 Assert.Equal(8, a.nnv)
                 Assert.Equal({"SCORE.PRED", "SCORE.RESD"}, Texts(Forms.MainFrame.varvw, 2).Skip(6))
                 Dim fml = a.vtxt(7).Split(ChrW(0))(3)
-                Assert.StartsWith("#adjusting#SCORE#GAUSSIAN#AGE#0##SEX#BC#0.5;", fml)
+                Assert.StartsWith("#adjusting#SCORE#GAUSSIAN#AGE###SEX#BC#0.5;", fml)
                 Assert.Contains("pr.btx<-c(""SEX"",""BC"",""0.5"");", fml)
                 Assert.Equal("SCORE.RESD <- pr.list[[2]];", a.vtxt(8).Split(ChrW(0))(3))
                 a.GetNewVarDist()

@@ -1,10 +1,11 @@
 # allOthers (stand-in R functions without a control of their own): getpred for table 575.
-# getpred fits yname on the predictors xx in fitdata (xf > 0: categorical; sxf != 0: smooth term, fitted with
+# getpred fits yname on the predictors xx in fitdata (xf > 0: categorical; sxf != 0: smooth term, none when sxf is empty, fitted with
 # mgcv::gam) with the family ydist, separately in each level of btx[1] when that names a variable, and returns
 # list(prediction, residual) for every row of alldata. A numeric btx[3] is a Box-Cox lambda: y is transformed
 # before the fit and the prediction stays on that scale.
 getpred <- function(fitdata, alldata, xx, xf, sxf, btx, yname, ydist) {
   lmd <- suppressWarnings(as.numeric(btx[3]))
+  if (length(sxf) == 0) sxf <- 0
   tr <- function(v) if (is.na(lmd)) v else if (abs(lmd) < 1e-6) log(v) else (v^lmd - 1) / lmd
   term <- ifelse(rep(xf, length.out = length(xx)) > 0, paste0("factor(", xx, ")"),
                  ifelse(rep(sxf, length.out = length(xx)) != 0, paste0("s(", xx, ")"), xx))
