@@ -284,8 +284,8 @@ Partial Public Class MainFrame
         ' the output page path.
         txt = txt & vbNewLine & "tmp.dsp<-c(tmp.dsp," & Chr(34) & datadsp & Chr(34) & "," & Chr(34) & " " & Chr(34) & ")"
         txt = txt & vbNewLine & "tmp.dsp<-c(tmp.dsp," & Chr(34) & Format(Now(), "yyyy-MM-dd") & Chr(34) & "," & Chr(34) & fname.Replace("\", "/") & Chr(34) & ")"
-        txt = txt & vbNewLine & "tmp.lbl<-vnamevlabel4html(EmpowerStatsR,vname,vlabel)"
-        txt = txt & vbNewLine & "DATADSTHTM(EmpowerStatsR,tmp.dsp,tmp.lbl)"
+        txt = txt & vbNewLine & "tmp.lbl<-vnamevlabel4html(LanveRenR,vname,vlabel)"
+        txt = txt & vbNewLine & "DATADSTHTM(LanveRenR,tmp.dsp,tmp.lbl)"
         ' Opened in append mode so whatever the call above put into the script stays ahead of this
         ' code.
         Dim tws As StreamWriter = New StreamWriter(xlsName1, True, System.Text.Encoding.GetEncoding(rencode))
@@ -312,7 +312,7 @@ Partial Public Class MainFrame
         txt = txt & vbNewLine & "tmp.dsp<-c(tmp.dsp," & Chr(34) & Format(Now(), "yyyy-MM-dd") & Chr(34) & "," & Chr(34) & fname.Replace("\", "/") & Chr(34) & ")"
         ' Labels are a plain name/label matrix here instead of vnamevlabel4html.
         txt = txt & vbNewLine & "tmp.lbl<-cbind(vname,vlabel)"
-        txt = txt & vbNewLine & "DATADSTHTM(EmpowerStatsR,tmp.dsp,tmp.lbl)"
+        txt = txt & vbNewLine & "DATADSTHTM(LanveRenR,tmp.dsp,tmp.lbl)"
         Dim tws As StreamWriter = New StreamWriter(xlsName1, True, System.Text.Encoding.GetEncoding(rencode))
         tws.WriteLine(all_Rfunction.datadsthtm.Text)
         tws.WriteLine(txt)

@@ -107,7 +107,7 @@ Module Server
             Case "empowerRDTMG"
                 Dim sb As New StringBuilder("empowerRDTMG")
                 For Each n As String In rlibNames
-                    sb.Append(SEP).Append("###").Append(n).Append("###").Append(ReadData("rlib", n & ".R"))
+                    sb.Append(SEP).Append("###").Append(n).Append("###").Append(ReadData("rlib", n & ".R").Replace("{dstkeys}", ReadData("", "dstkeys.txt").Trim()))
                 Next
                 sb.Append(SEP).Append("###projHTML###").Append(ReadData("rlib", "projHTML.htm"))
                 sb.Append(SEP).Append("###projMENU###").Append(ReadData("rlib", "projMENU.htm"))

@@ -1,5 +1,5 @@
-'共享的测试项目: 小数据经程序自己的新建项目 (a1_newproject, 一次 R 运行) 得 data.Rdata 与 data.dst,
-'变量记录 (测试数据) 由程序写入 TESTPROJ.ini (saveproject), 再经 a1_openproject 打开, 与用户操作一样
+'共享的测试项目: 小数据 (带变量注解与取值注解的 data.Rdata) 经程序自己的新建项目 (a1_newproject, 一次 R 运行) 得 data.dst,
+'变量由 a0.Readdst 从 .dst 读入, 程序写 TESTPROJ.ini (saveproject), 再经 a1_openproject 打开, 与用户操作一样
 Friend Module Project
     Public Const Name As String = "TESTPROJ"
     Public ReadOnly Vars As String() = {"ID", "AGE", "SEX", "GROUP", "SCORE", "CITY"}
@@ -19,15 +19,6 @@ Friend Module Project
     '一条变量记录: 名称, 分类数 (0 = 连续), 取值, 类型, 注解, 取值注解 (以 Chr(0) 分隔, 取值以 Tab 分隔)
     Public Function Vtxt(name As String, ncat As Integer, codes As String, type As String, label As String, codelabels As String) As String
         Return String.Join(ChrW(0), {name, CStr(ncat), codes, type, label, codelabels})
-    End Function
-
-    Private Function Records() As String()
-        Return {Vtxt("ID", 0, "", "(num)", "ID", ""),
-                Vtxt("AGE", 0, "", "(num)", "Age in years", ""),
-                Vtxt("SEX", 2, "1" & vbTab & "2", "(num)", "Sex", "Male" & vbTab & "Female"),
-                Vtxt("GROUP", 3, "1" & vbTab & "2" & vbTab & "3", "(num)", "GROUP", "1" & vbTab & "2" & vbTab & "3"),
-                Vtxt("SCORE", 0, "", "(num)", "Test score", ""),
-                Vtxt("CITY", 3, "A" & vbTab & "B" & vbTab & "C", "$(char)", "CITY", "A" & vbTab & "B" & vbTab & "C")}
     End Function
 
     '新建项目 (a1_newproject): 填数据文件, 工作目录, 项目名, 按 "打开"; R 运行后 MainFrame 载入
@@ -65,16 +56,11 @@ Friend Module Project
         Dir = NewDir("project")
         Ini = Path.Combine(Dir, Name & ".ini")
         File.WriteAllText(Path.Combine(Dir, "data.txt"), DataText())
-        NewProject(Path.Combine(Dir, "data.txt"), Dir, Name)
+        Rscript("d <- read.delim('" & Dir & "/data.txt'); attr(d$AGE, 'label') <- 'Age in years'; attr(d$SEX, 'label') <- 'Sex'; " &
+                "attr(d$SEX, 'labels') <- c(Male = 1, Female = 2); attr(d$SCORE, 'label') <- 'Test score'; save(d, file = '" & Dir & "/data.Rdata')")
+        NewProject(Path.Combine(Dir, "data.Rdata"), Dir, Name)
         Assert.True(File.Exists(Path.Combine(Dir, "data.dst")), "the new project's R run wrote no data.dst")
-        '.dst 无表头 (关键字是隐藏字符串), 故新项目 nv = 0; 变量记录作为测试数据放入, 由程序写 .ini
         Run(Sub()
-                Dim recs = Records()
-                Forms.a0.nv = recs.Length
-                Forms.a0.nnv = recs.Length
-                For i As Integer = 1 To recs.Length
-                    Forms.a0.vtxt(i) = recs(i - 1)
-                Next
                 Forms.MainFrame.txtprojdesp.Text = "Project fixture"
                 Forms.MainFrame.saveproject()
             End Sub)

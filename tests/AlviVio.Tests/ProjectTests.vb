@@ -81,17 +81,34 @@ Public Class ProjectTests
         Assert.True(File.Exists(Fn(d, "visits.Rdata")))
         Assert.False(File.Exists(Fn(d, "visits_dst.R")))
         Dim dst = File.ReadAllLines(Fn(d, "visits.dst"))
-        Assert.StartsWith("ID ", dst(0))
-        Assert.StartsWith("WEIGHT ", dst(1))
-        Assert.StartsWith("SEX ", dst(2))
         Assert.Contains(Row("55.25", 1), dst)
         Assert.Equal(3, dst.Where(Function(l) l = String.Format(" {0,-12} | {1}", "Total", 3)).Count)
         Run(Sub()
                 Assert.False(Forms.a1_newproject.Visible)
                 Assert.Equal("VISITS", Forms.a0.projname)
+                Assert.Equal({"ID", "WEIGHT", "SEX"}, Forms.a0.vname.Skip(1).Take(Forms.a0.nv))
                 Assert.Equal("VISITS", Forms.MainFrame.txtprojname.Text)
                 Assert.Equal("visits", Forms.MainFrame.txtssdname.Text)
                 Assert.Equal(Fn(d, "visits.dst"), Forms.MainFrame.txtdstname.Text.Replace("\", "/"))
+            End Sub)
+    End Sub
+
+    '新项目的变量来自其 .dst 的表头与变量行 (a0.Readdst): 数值列, 取值少的分类列, 文本列; 注解即变量名
+    <Fact>
+    Public Sub NewProjectFromTabTextTakesEachColumnAsAVariableFromItsDst()
+        Behind()
+        Dim d As String = NewDir("newvars")
+        File.WriteAllText(Fn(d, "data.txt"), Project.DataText())
+        NewProject(Fn(d, "data.txt"), d, "VARS")
+        Run(Sub()
+                With Forms.a0
+                    Assert.Equal(6, .nv)
+                    Assert.Equal(24, .nobs)
+                    Assert.Equal(Project.Vars, Enumerable.Range(1, 6).Select(Function(i) .vname(i)))
+                    Assert.Equal(Project.Vtxt("AGE", 0, "0", "(num)", "AGE", "0"), .vtxt(2))
+                    Assert.Equal(Project.Vtxt("SEX", 2, "1" & vbTab & "2", "(num)", "SEX", "1" & vbTab & "2"), .vtxt(3))
+                    Assert.Equal(Project.Vtxt("CITY", 3, "A" & vbTab & "B" & vbTab & "C", "$(char)", "CITY", "A" & vbTab & "B" & vbTab & "C"), .vtxt(6))
+                End With
             End Sub)
     End Sub
 
@@ -116,10 +133,11 @@ Public Class ProjectTests
         NewProject(Fn(d, "small.xlsx"), d, "XLSPROJ")
         Assert.Contains("Excel", Messages(0))
         Assert.Equal({"ID" & vbTab & "WEIGHT" & vbTab & "SEX" & vbTab & "NAME", "1" & vbTab & "60.5" & vbTab & "1" & vbTab & "An"}, File.ReadAllLines(Fn(d, "small.txt")).Take(2))
-        Dim dst = File.ReadAllLines(Fn(d, "small.dst"))
-        Assert.StartsWith("NAME ", dst(3))
-        Assert.Contains(Row("Cy", 1), dst)
-        Run(Sub() Assert.Equal("XLSPROJ", Forms.a0.projname))
+        Assert.Contains(Row("Cy", 1), File.ReadAllLines(Fn(d, "small.dst")))
+        Run(Sub()
+                Assert.Equal("XLSPROJ", Forms.a0.projname)
+                Assert.Equal("NAME", Forms.a0.vname(4))
+            End Sub)
         '以 .xls 为名的制表符文本不经 Excel
         File.WriteAllText(Fn(d, "tabs.xls"), "A" & vbTab & "B" & vbCrLf & "1" & vbTab & "2" & vbCrLf)
         Messages.Clear()
@@ -139,10 +157,12 @@ Public Class ProjectTests
         File.Copy(Fn(Project.Dir, "data.Rdata"), Fn(d, "old.Rdata"))
         NewProject(Fn(d, "old.Rdata"), d, "RDPROJ")
         Dim dst = File.ReadAllLines(Fn(d, "old.dst"))
-        Assert.Equal(Project.Vars, dst.Take(6).Select(Function(l) l.Split(" "c)(0)))
         Assert.Contains(Row("3", 8), dst)
         Assert.False(File.Exists(Fn(d, "old_dst.R")))
-        Run(Sub() Assert.Equal("old", Forms.a0.ssdname))
+        Run(Sub()
+                Assert.Equal("old", Forms.a0.ssdname)
+                Assert.Equal(Project.Vars, Forms.a0.vname.Skip(1).Take(Forms.a0.nv))
+            End Sub)
     End Sub
 
     '找不到分隔符: 文本格式对话框 (dlm2Data) 打开; 选变量名行与第一行数据后存成新的制表符文件
@@ -268,7 +288,7 @@ Public Class ProjectTests
         '.dst 已存在, 回答 "否": 不运行 R, 用已有的 .dst 打开
         Dim d2 As String = NewDir("newreuse")
         File.WriteAllText(Fn(d2, "data.txt"), Project.DataText())
-        File.WriteAllText(Fn(d2, "data.dst"), "")
+        File.WriteAllText(Fn(d2, "data.dst"), [Get](Function() Forms.a0.tstr(1)) & vbCrLf) '只有表头结束行的 .dst
         Answers.Enqueue(DialogResult.No)
         Run(Sub()
                 Dim f = Forms.a1_newproject
@@ -312,8 +332,7 @@ Public Class ProjectTests
                 Assert.Equal({"ID", "AGE", "SEX", "GROUP", "SCORE", "CITY"}, mf.varvw.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
                 Assert.Equal("Sex", mf.varvw.Items(2).SubItems(3).Text)
                 Dim dst = mf.dstvw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "|" & i.SubItems(1).Text).ToList()
-                Assert.Equal("3-|SEX", dst(dst.IndexOf("3-|SEX")))
-                Assert.Equal("3|" & Row("2", 12), dst(dst.IndexOf("3-|SEX") + 4))
+                Assert.Equal("3|" & Row("2", 12), dst(dst.IndexOf("3-|SEX Sex") + 4))
             End Sub)
     End Sub
 
@@ -565,7 +584,7 @@ Public Class ProjectTests
         Run(Sub()
                 With Forms.a0
                     Assert.Equal(Project.Vtxt("SEX", 2, "1" & vbTab & "2", "(num)", "Gender", "Man" & vbTab & "Woman"), .vtxt(3))
-                    Assert.Equal(Project.Vtxt("AGE", 0, "", "(num)", "Age  years ", ""), .vtxt(2))
+                    Assert.Equal(Project.Vtxt("AGE", 0, "0", "(num)", "Age  years ", "0"), .vtxt(2))
                     Assert.Equal(Project.Vtxt("CITY", 3, "A" & vbTab & "B" & vbTab & "C", "$(char)", "CITY", "A" & vbTab & "B" & vbTab & "C"), .vtxt(6))
                     Assert.Equal(Project.Vtxt("GROUP", 3, "1" & vbTab & "2" & vbTab & "3", "(num)", "Study arm", "Placebo" & vbTab & "Low=dose" & vbTab & "High"), .vtxt(4))
                 End With

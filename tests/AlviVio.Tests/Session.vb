@@ -36,6 +36,7 @@ Friend Module Session
                     .basePkgs = {"422:survival stats"}
                     .wbpackage = ""
                     .popmsg = "AlviVio"
+                    .tstrp1(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dstkeys.txt")).Trim())
                     .useremail = "USER@EXAMPLE.COM"
                     .userpwd = "pass1"
                     .loginstatus = 1

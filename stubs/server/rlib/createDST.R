@@ -1,7 +1,7 @@
-# createDST (stand-in R code, run after outfile, datatxt, pathtxt are set): writes the .dst of EmpowerStatsR.
-# The .dst header's keywords are hidden strings of the program (only a login reply gives them), so no header is
-# written: without its keywords a0.Readdst reads the variable lines from the top. One line per variable (name, type: "(num)" or "$(char)", label, TAB code=label|...), two
-# separator lines, the distribution blocks (dst.block of datadst) and the end line.
+# createDST (stand-in R code, run after datadst and after outfile, datatxt, pathtxt are set): writes the .dst of EmpowerStatsR.
+# The header that a0.Readdst reads: lines of a keyword (dst.keys of datadst) padded to 24 columns and its value (data
+# name, data folder, records, variables), then the line tstr(1). Then one line per variable (name, type: "(num)" or
+# "$(char)", label, TAB code=label|...), two separator lines, the distribution blocks (dst.block of datadst) and the end line.
 local({
   d <- EmpowerStatsR
   nm <- toupper(names(d))
@@ -16,5 +16,6 @@ local({
   typ <- ifelse(vapply(d, function(x) is.numeric(x) || is.logical(x), TRUE), "(num)", "$(char)")
   vlines <- sprintf("%-*s%-10s%s%s", max(nchar(nm), 8) + 2, nm, typ, lab, vl)
   blocks <- unlist(lapply(seq_along(d), function(i) dst.block(d[[i]], nm[i], if (lab[i] == nm[i]) "" else lab[i])))
-  writeLines(c(vlines, "", strrep("-", 40), blocks, "****** THE END ******"), outfile)
+  head <- sprintf("%-24s%s", dst.keys[3:6], c(datatxt, getwd(), nrow(d), ncol(d)))
+  writeLines(c(head, dst.keys[2], vlines, "", strrep("-", 40), blocks, "****** THE END ******"), outfile)
 })
