@@ -90,6 +90,7 @@ Public Class SessionTests
                                u.Cancel_Button.PerformClick()
                                Return True
                            End Function
+                Forms.a0.wrtRfunc = False
                 Try
                     CallPriv(Forms.a0, "Btnstart_Click", Forms.a0.btnstart, EventArgs.Empty)
                 Finally
@@ -102,7 +103,7 @@ Public Class SessionTests
         Assert.Contains("新版本 (产生于 2099-12-31) 已发布", shown)
         Assert.Contains("你要更新到新版本吗？", shown)
         Assert.DoesNotContain("2000-00-00", shown)
-        Assert.True(Until(Function() Forms.a0.wbgetDTMG.Url.ToString.Contains("p=empowerRDTMG") AndAlso Forms.MainFrame.Visible))
+        Assert.True(Until(Function() Forms.a0.wrtRfunc AndAlso Forms.MainFrame.Visible), "the session's R library did not come")
     End Sub
 
     <Fact>
