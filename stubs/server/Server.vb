@@ -106,8 +106,9 @@ Module Server
                 Return "|0|"
             Case "empowerRDTMG"
                 Dim sb As New StringBuilder("empowerRDTMG")
+                Dim dstkeys As String = ReadData("", "dstkeys.txt").Trim()
                 For Each n As String In rlibNames
-                    sb.Append(SEP).Append("###").Append(n).Append("###").Append(ReadData("rlib", n & ".R").Replace("{dstkeys}", ReadData("", "dstkeys.txt").Trim()))
+                    sb.Append(SEP).Append("###").Append(n).Append("###").Append(ReadData("rlib", n & ".R").Replace("{dstkeys}", dstkeys))
                 Next
                 sb.Append(SEP).Append("###projHTML###").Append(ReadData("rlib", "projHTML.htm"))
                 sb.Append(SEP).Append("###projMENU###").Append(ReadData("rlib", "projMENU.htm"))

@@ -54,21 +54,27 @@ Public Class SessionTests
         Assert.Contains("broken on purpose", File.ReadAllText(Path.Combine(d, "bad.log")))
     End Sub
 
+    '会话检查, 上次检查在 31 分钟前: 问服务 (p=chkss), 等到其回复 (lastChkTime 更新)
+    Private Shared Sub CheckSessionNow()
+        Dim t0 As Date = Now.AddMinutes(-31)
+        Run(Sub()
+                Forms.a0.lastChkTime = t0
+                Forms.a0.ChkSSID()
+            End Sub)
+        Assert.True(Until(Function() Forms.a0.lastChkTime > t0))
+    End Sub
+
     <Fact>
     Public Sub ChkSSIDAsksTheServiceOnlyAfterThirtyMinutesAndKeepsTheSession()
         BehindSettled()
-        Dim t0 As Date = Now.AddMinutes(-31), t1 As Date = Now.AddMinutes(-10)
+        Dim t1 As Date = Now.AddMinutes(-10)
         Run(Sub()
                 Forms.a0.lastChkTime = t1
                 Forms.a0.ChkSSID()
             End Sub)
         Threading.Thread.Sleep(1000)
-        Run(Sub()
-                Assert.Equal(t1, Forms.a0.lastChkTime)
-                Forms.a0.lastChkTime = t0
-                Forms.a0.ChkSSID()
-            End Sub)
-        Assert.True(Until(Function() Forms.a0.lastChkTime > t0))
+        Run(Sub() Assert.Equal(t1, Forms.a0.lastChkTime))
+        CheckSessionNow()
         Run(Sub()
                 Assert.Contains("p=chkss", Forms.a0.wbgetDTMG.Url.ToString)
                 Assert.False(Forms.a0.IsDisposed)
@@ -138,12 +144,7 @@ Public Class SessionTests
         End Try
         Assert.Equal({"Install all R packages now?"}, Messages.ToArray())
         '只问一次: 之后的会话检查 (p=chkss) 的回复不再问
-        Dim t0 As Date = Now.AddMinutes(-31)
-        Run(Sub()
-                Forms.a0.lastChkTime = t0
-                Forms.a0.ChkSSID()
-            End Sub)
-        Assert.True(Until(Function() Forms.a0.lastChkTime > t0))
+        CheckSessionNow()
         Assert.Equal({"Install all R packages now?"}, Messages.ToArray())
         Dim msd As String = [Get](Function() Forms.a0.msdpath)
         Assert.Equal("source(""http://127.0.0.1:8631/alvivio/R/R422/installPackages.R"")", File.ReadAllText(Path.Combine(msd, "installPackage.R")).Trim())
