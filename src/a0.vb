@@ -391,7 +391,6 @@ Public Class a0
                 str0 = str0 & " " & Split(vtxt(fp), Chr(0))(0) & ":" & fp
             End If
         Next
-        nobs = 0
         nidx = 0
         kx = 0
         If File.Exists(newdstfile00) Then

@@ -1,6 +1,7 @@
 ' Stand-in for the vendor web service (wb3w / wb3wx) on 127.0.0.1: answers the program's requests in the shapes it parses; sign-in and register always refuse.
 Imports System.Collections.Generic
 Imports System.IO
+Imports System.IO.Compression
 Imports System.Net
 Imports System.Text
 Imports System.Text.RegularExpressions
@@ -63,22 +64,29 @@ Module Server
         End If
         Dim name As String = urlPath.Substring(urlPath.LastIndexOf("/"c) + 1)
         Dim body As String = Nothing
+        Dim zip As Byte() = Nothing
         If urlPath.StartsWith("/alvivio/", StringComparison.OrdinalIgnoreCase) Then
             If name.Equals("service.aspx", StringComparison.OrdinalIgnoreCase) OrElse name.Equals("service2.aspx", StringComparison.OrdinalIgnoreCase) Then
                 body = Answer(q)
             ElseIf Regex.IsMatch(name, "^xfidPackages[^/]*\.txt$", RegexOptions.IgnoreCase) Then
                 body = ""
+            ElseIf name.Equals("AlviVio_examples.zip", StringComparison.OrdinalIgnoreCase) Then
+                ' the example projects: the folder examples/, zipped when asked
+                Dim tmp As String = Path.Combine(Path.GetTempPath(), "AlviVio_examples." & Guid.NewGuid().ToString("N") & ".zip")
+                ZipFile.CreateFromDirectory(Path.Combine(dataDir, "examples"), tmp)
+                zip = File.ReadAllBytes(tmp)
+                File.Delete(tmp)
             End If
         End If
         Dim status As Integer = 200
-        If body Is Nothing Then
+        If body Is Nothing AndAlso zip Is Nothing Then
             status = 404
             body = "<html><head><meta charset=""utf-8""><title>404 Not Found</title></head><body>Not found</body></html>"
         End If
         Console.WriteLine(status & " " & urlPath & " p=" & Arg(q, "p") & " m=" & Arg(q, "m"))
-        Dim bytes As Byte() = New UTF8Encoding(False).GetBytes(body)
+        Dim bytes As Byte() = If(zip, New UTF8Encoding(False).GetBytes(body))
         ctx.Response.StatusCode = status
-        ctx.Response.ContentType = If(name.EndsWith(".txt", StringComparison.OrdinalIgnoreCase), "text/plain; charset=utf-8", "text/html; charset=utf-8")
+        ctx.Response.ContentType = If(zip IsNot Nothing, "application/zip", If(name.EndsWith(".txt", StringComparison.OrdinalIgnoreCase), "text/plain; charset=utf-8", "text/html; charset=utf-8"))
         ctx.Response.ContentLength64 = bytes.Length
         ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
         ctx.Response.Close()

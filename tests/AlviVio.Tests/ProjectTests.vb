@@ -328,6 +328,7 @@ Public Class ProjectTests
                 End With
                 Dim mf = Forms.MainFrame
                 Assert.Equal("6", mf.txtnvar.Text)
+                Assert.Equal("24", mf.txtnobs.Text)
                 Assert.Equal(Project.Name, mf.trvw.Nodes(0).Text)
                 Assert.Equal({"ID", "AGE", "SEX", "GROUP", "SCORE", "CITY"}, mf.varvw.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
                 Assert.Equal("Sex", mf.varvw.Items(2).SubItems(3).Text)
@@ -386,9 +387,9 @@ Public Class ProjectTests
         Assert.Empty(Messages)
     End Sub
 
-    '练习用的项目: 服务不提供 (downloadfiles 为假) 时列表为空; 目录中已有的 .ini 列出; 再按回到最近的项目
+    '练习用的项目: 目录中没有 .ini 时从服务下载 (AlviVio_examples.zip) 并列出, 打开时数据从该目录读; 已有 .ini 时不下载; 再按回到最近的项目
     <Fact>
-    Public Sub ExampleProjectsComeOnlyFromTheExamplesFolderOrTheService()
+    Public Sub ExampleProjectsComeFromTheServiceAndOpenFromTheExamplesFolder()
         Open()
         Run(Sub()
                 Dim f = Forms.a1_openproject
@@ -397,12 +398,23 @@ Public Class ProjectTests
                 Dim ex = Forms.a0.myPath0 & "\AlviVio_examples"
                 If Directory.Exists(ex) Then Directory.Delete(ex, True)
                 CallPriv(f, "btnsampleproject_Click", Nothing, EventArgs.Empty)
-                Assert.True(Directory.Exists(ex))
-                Assert.Equal(0, f.lstrecentprojects.Items.Count)
                 Assert.Equal("我的分析项目", f.btnsampleproject.Text)
+                Assert.Equal({(ex & "\BPSTUDY.ini").Replace("\", "/")}, f.lstrecentprojects.Items.Cast(Of String).Select(Function(s) s.Replace("\", "/")))
+                f.lstrecentprojects.SelectedIndex = 0
+                CallPriv(f, "OK_Button_Click", Nothing, EventArgs.Empty)
+                Assert.False(f.Visible)
+                With Forms.a0
+                    Assert.Equal("BPSTUDY", .projname)
+                    Assert.Equal({"ID", "AGE", "SEX", "BMI", "SMOKE", "GROUP", "SBP"}, .vname.Skip(1).Take(.nv))
+                    Assert.Equal(40, .nobs)
+                    Assert.Equal(ex, .ssdpath)
+                End With
+                Assert.Equal("40", Forms.MainFrame.txtnobs.Text)
+                f.Show()
                 CallPriv(f, "btnsampleproject_Click", Nothing, EventArgs.Empty)
                 Assert.Equal("练习用的分析项目", f.btnsampleproject.Text)
                 Assert.Contains(Project.Ini, f.lstrecentprojects.Items.Cast(Of String).Select(Function(s) s.Replace("\", "/")))
+                File.Delete(ex & "\BPSTUDY.ini")
                 File.WriteAllText(ex & "\demo.ini", "")
                 CallPriv(f, "btnsampleproject_Click", Nothing, EventArgs.Empty)
                 Assert.Equal(1, f.lstrecentprojects.Items.Count)
