@@ -189,8 +189,8 @@ Public Class Login
         part = Split(wbChkemail.DocumentText.ToString, "|")
         If InStr(strUrl, "p=chkRegis", vbTextCompare) <> 0 Then
             lblWarning.Visible = True
-            If part(1) <> "0" Then
-                lblWarning.Text = part(2)
+            If UBound(part) < 1 OrElse part(1) <> "0" Then
+                If UBound(part) >= 2 Then lblWarning.Text = part(2)
             Else
                 lblWarning.Text = "验证码已发送到邮箱，请查收"
             End If
