@@ -54,7 +54,7 @@ Partial Public Class MainFrame
         Me.Height = Screen.PrimaryScreen.WorkingArea.Height * 0.9
         ' Raise a small window to the minimum when the screen has room, e.g. an 1152-wide area
         ' gives 1036, which becomes 1050.
-        If Me.Width < 1080 And Screen.PrimaryScreen.WorkingArea.Width >= 1050 Then Me.Width = 1050
+        If Me.Width < 1050 And Screen.PrimaryScreen.WorkingArea.Width >= 1050 Then Me.Width = 1050
         ' Same for height, e.g. an 800-high area gives 720, which becomes 750.
         If Me.Height < 750 And Screen.PrimaryScreen.WorkingArea.Height >= 750 Then Me.Height = 750
 
