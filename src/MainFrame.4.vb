@@ -263,6 +263,7 @@ Partial Public Class MainFrame
         Dim strzip As String = a0.myPath0 + "\zip.exe"
         If System.IO.File.Exists(strzip) = False Then
             txtview.Text = "未发现 zip 程序！"
+            Exit Sub
         End If
         Dim p As New ProcessStartInfo
         p.FileName = strzip
