@@ -54,7 +54,7 @@ Partial Public Class MainFrame
             End If
         End If
 
-        If fname2extension(trvw.Nodes(theTableNumber + 1).Nodes(1).Text) <> "html" Then
+        If isOK AndAlso fname2extension(trvw.Nodes(theTableNumber + 1).Nodes(1).Text) <> "html" Then
             view_webshow.Show()
             view_webshow.Focus()
             view_webshow.showOutputs(curFolder, "", "")
@@ -63,7 +63,7 @@ Partial Public Class MainFrame
         If rstatus = 0 Or (isOK = True) Then
             ' Both sides are wrapped in colons so only whole entries match. For example, "T1" is
             ' not found in ":T12", because ":T1:" is searched in ":T12:". The match ignores case.
-            If InStr(a0.tabl & ":", ":" & tbtitle & ":", CompareMethod.Text) <= 0 Then
+            If tbtitle > "" AndAlso InStr(a0.tabl & ":", ":" & tbtitle & ":", CompareMethod.Text) <= 0 Then
                 a0.tabl = a0.tabl & ":" & tbtitle
             End If
             a0.ChkSSID()
@@ -80,6 +80,10 @@ Partial Public Class MainFrame
         SplitContainer1.Panel2.Controls.Add(txtview)
         txtview.Dock = DockStyle.Fill
         Me.Refresh()
+        If Not File.Exists(curlog) Then
+            txtview.Text = ""
+            Exit Sub
+        End If
         Dim str As StreamReader = New StreamReader(curlog, Encoding.GetEncoding(rencode))
         txtview.Text = str.ReadToEnd().Replace(vbLf, vbCrLf & vbLf)
         str.Close()
@@ -117,7 +121,7 @@ Partial Public Class MainFrame
     Public Function runRprogram(Rfname As String, refreshme As Boolean, Optional showtxt As String = "") As Object
         savetmpini()
         Dim Rversion As Object = RFname2RVersion(Rfname)
-        Dim cmdtxt As Object = a0.msdpath & "\" & Rversion & "\bin\" & a0.osbitstr & "\R CMD BATCH --vanilla "
+        Dim cmdtxt As Object = """" & a0.msdpath & "\" & Rversion & "\bin\" & a0.osbitstr & "\R"" CMD BATCH --vanilla "
         Dim rbatfilename As String = a0.myPath0 & "\R.bat"
         If File.Exists(rbatfilename) Then File.Delete(rbatfilename)
         Dim mteepath As String = a0.myPath0 & "\mtee"
@@ -135,7 +139,7 @@ Partial Public Class MainFrame
         ' Repaints now, because WaitForExit below blocks the UI thread until R ends.
         Me.Refresh()
         Dim ssw4run As StreamWriter = New StreamWriter(rbatfilename, False, Encoding.GetEncoding(rencode))
-        ssw4run.WriteLine(cmdtxt & Rfname & " " & rLogfilename)
+        ssw4run.WriteLine(cmdtxt & """" & Rfname & """ """ & rLogfilename & """")
         ssw4run.Close()
 
         Dim p As Process
