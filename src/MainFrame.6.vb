@@ -113,6 +113,10 @@ Partial Public Class MainFrame
         Call cleanProject()
     End Sub
 
+    Private Function jsEsc(s As String) As String
+        Return s.Replace("\", "\\").Replace(Chr(34), "\" & Chr(34))
+    End Function
+
     Sub writeMenuHTML()
         Dim htmpath = a0.wkpath & "\" & a0.projname & "_website\"
         ' From here on, errors are skipped, so a failed copy or write does not stop the rest of
@@ -142,9 +146,9 @@ Partial Public Class MainFrame
         ' The menu text is a JavaScript snippet with projName, projDesp and menu. menu is an array
         ' of groups, and each group is a title followed by file names. The first group is the data
         ' group.
-        Dim menu As String = "var projName=" & Chr(34) & a0.projname & Chr(34) & ";"
-        menu = menu & vbNewLine & "var projDesp = " & Chr(34) & a0.projdesp & Chr(34) & ";"
-        menu = menu & vbNewLine & "var menu=[[" & Chr(34) & "数据" & Chr(34) & "," & Chr(34) & a0.projname & "_variables.xls" & Chr(34)
+        Dim menu As String = "var projName=" & Chr(34) & jsEsc(a0.projname) & Chr(34) & ";"
+        menu = menu & vbNewLine & "var projDesp = " & Chr(34) & jsEsc(a0.projdesp) & Chr(34) & ";"
+        menu = menu & vbNewLine & "var menu=[[" & Chr(34) & "数据" & Chr(34) & "," & Chr(34) & jsEsc(a0.projname) & "_variables.xls" & Chr(34)
         ' Rebuilds the data description page so the existence check below sees a fresh file.
         Call createDataDstHTM()
         xlsName = a0.wkpath & "\" & a0.projname & "_datadst.htm"
@@ -231,8 +235,8 @@ Partial Public Class MainFrame
                 Dim tfiles() As String = Directory.GetFiles(dname)
                 For Each fname In tfiles
                     vname = fname2fname(fname)
-                    Dim fext = fname2extension(fname)
-                    If InStr(1, ".htm.txt.R.xls.lst.png.", fext, vbTextCompare) > 0 Then
+                    Dim fext = "." & fname2extension(fname) & "."
+                    If InStr(1, ".html.htm.txt.R.xls.lst.png.", fext, vbTextCompare) > 0 Then
                         If vvc = "" Then
                             vvc = vname
                         Else
