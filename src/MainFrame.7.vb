@@ -29,6 +29,7 @@ Partial Public Class MainFrame
         Dim i_Width, i_Height As Integer
         i_Width = activeimg.Width
         i_Height = activeimg.Height
+        activeimg.Dispose()
 
         Dim img_Width, img_Height As Double
         img_Width = Math.Max(Math.Floor(wb.Width * 0.9), i_Width)
@@ -127,7 +128,7 @@ Partial Public Class MainFrame
         '添加节点 start
         trvw.Nodes(insertPos + 1).Nodes.Add(objC & ".R")
         trvw.Nodes(insertPos + 1).Expand()
-        trvw.SelectedNode = trvw.Nodes(insertPos + 1).Nodes(0)
+        trvw.SelectedNode = trvw.Nodes(insertPos + 1).Nodes(trvw.Nodes(insertPos + 1).Nodes.Count - 1)
         '添加节点 end
 
         If a0.RwrtNrun = 1 Then runCode()
@@ -238,6 +239,11 @@ Partial Public Class MainFrame
         Dim exitCode As Integer = pc.ExitCode
         pc.Close()
 
+        If exitCode <> 0 Then
+            MsgBox(a0.wkpath & "\" & a0.projname & ".zip 生成失败!")
+            Exit Sub
+        End If
+
         MsgBox(a0.wkpath & "\" & a0.projname & ".zip 成功生成!")
     End Sub
 
@@ -263,7 +269,7 @@ Partial Public Class MainFrame
 
         Dim treeNode As TreeNode = e.Data.GetData("System.Windows.Forms.TreeNode")
 
-        If Not treeNode.Parent Is Nothing Then Exit Sub   '只允许顶层的node进行拖曳
+        If treeNode Is Nothing OrElse Not treeNode.Parent Is Nothing Then Exit Sub   '只允许顶层的node进行拖曳
 
         Dim nodeindex As Integer = 0, selectedindex As Integer = 0, targetindex As Integer = 0, nextindex As Integer = 0
 
@@ -282,7 +288,7 @@ Partial Public Class MainFrame
                 nextindex = targetindex
                 selectedindex = nodeindex
 
-                If nextindex <> selectedindex And targetindex >= 2 Then
+                If nextindex <> selectedindex And targetindex >= 2 And nodeindex >= 1 Then
 
                     Dim curbtitle = a0.strtbtitle(nodeindex - 1)
                     Dim curbvset = a0.strtbvset(nodeindex - 1)
