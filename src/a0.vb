@@ -112,6 +112,7 @@ Public Class a0
         If Not IsValidString(uname, ".ABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789_-") Then
             MsgBox("Windows 用户名不能有空格与中文字符: " & uname & vbCrLf & vbTab & "Please install AlviVio under another Windows user!")
             Me.Close()
+            Exit Sub
         End If
         myPath = Replace(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\AlviVio", "\", "/")
         myPath0 = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\AlviVio"
@@ -224,7 +225,7 @@ Public Class a0
         ss1 = ""
         ds1 = ""
         On Error Resume Next
-        While str1 <> tstr(1)
+        While str1 <> tstr(1) AndAlso fp1.Peek <> -1
             str1 = Trim(fp1.ReadLine())
             If Trim(Mid(str1, 1, 14)) = tstr(2) Then ss1 = Mid(str1, 25)
             If Trim(Mid(str1, 1, 13)) = tstr(3) Then ds1 = Mid(str1, 25)
@@ -594,7 +595,7 @@ Public Class a0
                             downloadfiles(RpackageBinURL & "library.zip/" & pkgname & ".zip", filename1, True, True, True)
                         End If
                     Next
-                    downloadfiles(RpackageBinURL & "xfidPackages" & RdefaultVersion & ".txt", "", False, True, True)
+                    downloadfiles(RpackageBinURL & "xfidPackages" & Rversion & ".txt", "", False, True, True)
                 End If
 
                 Dim ftxtup As StreamWriter
@@ -623,8 +624,8 @@ Public Class a0
                     If Trim(strTemp(1)) > "" Then
                         Dim strPkgs As String() = Split(Trim(strTemp(1)), ",")
                         For m = 0 To UBound(strPkgs)
-                            Dim file1 As String = msdpath & "\" & RdefaultVersion & "\library\" & Trim(strPkgs(m))
-                            Dim file1x As String = "\" & RdefaultVersion & "\library"
+                            Dim file1 As String = msdpath & "\" & Rversion & "\library\" & Trim(strPkgs(m))
+                            Dim file1x As String = "\" & Rversion & "\library"
 
                             If Not Directory.Exists(file1) Then downloadfiles(RSourcePath & Rversion & "/library.zip/" & strPkgs(m) & ".zip", file1x, True, True, False)
                         Next
@@ -714,7 +715,7 @@ Public Class a0
             id1 = InStr(1, str9, "我理解", CompareMethod.Text)
             If Not (id1 > 0 And id1 < 100) Then
                 If InStr(xurl, fname2path(wb3w), CompareMethod.Text) > 0 Then
-                    wbterm.DocumentText.Remove(0)
+                    wbterm.DocumentText = ""
                     wb3w = wb3wx
                 End If
             End If
