@@ -169,7 +169,7 @@ Public Class a1_newproject
             ' Repaints the "running" label before the R run blocks the form.
             Refresh()
             Dim rtn As Integer = MainFrame.runRprogram(a0.wkpath & "\" & dstprogramfname, True, "")
-            If IO.File.Exists(a0.wkpath & "\" & dstprogramfname) Then IO.File.Delete(a0.wkpath & "\" & dstprogramfname)
+            If IO.File.Exists(a0.wkpath & "\" & dstprogramfname) AndAlso IO.File.Exists(a0.wkpath & "\" & a0.dstname) Then IO.File.Delete(a0.wkpath & "\" & dstprogramfname)
         End If
         lblRrun.Visible = False
         Refresh()
