@@ -261,7 +261,7 @@ Partial Public Class all_Rfunction
                                     vlbl = vlbl & """" & cwps1(0).Trim().ToUpper() & "." & Trim(cwps(ck)) & """"
                                     ' For recoded variables the label is read at run time from the
                                     ' factor level in the same position.
-                                    If InStr(cwps1(3), ",tmp.newcode)") > 0 Then vlblcn = vlblcn & "levels(factor(LanveRenR$" & cwps1(0).Trim().ToUpper() & "))[" & ck + 1 & "]" Else vlblcn = vlblcn & """  " & cwps2(ck).Trim() & """"
+                                    If InStr(cwps1(3), ",tmp.newcode)") > 0 Then vlblcn = vlblcn & "levels(factor(LanveRenR$" & cwps1(0).Trim().ToUpper() & "))[" & ck + 1 & "]" Else vlblcn = vlblcn & """  " & If(ck <= UBound(cwps2), cwps2(ck), cwps(ck)).Trim() & """"
                                 End If
                             Next
                         End If
