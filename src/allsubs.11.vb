@@ -62,6 +62,7 @@ Partial Module allsubs
                             If vlblstring2vtxt(vlbl_varname & vbTab & vlbl_varlable & vbTab & vlbl_varinfo) Then vlblupdated = True
                         End If
                         vlbl_varname = vlblname(0).Trim().ToUpper()
+                        vlbl_varlable = ""
                         vlbl_varlable = vlblname(2)
                         vlbl_varinfo = ""
                     Else
@@ -247,6 +248,8 @@ Partial Module allsubs
         Dim fld As String = vbTab
 
         Dim rec As New StreamReader(recfile, Encoding.GetEncoding(rencode))
+        Dim dat As StreamWriter = Nothing
+        Try
 
         rs = rec.ReadLine()
         nvar = CInt(Split(rs.Trim(), " ")(0))
@@ -288,7 +291,7 @@ Partial Module allsubs
         ' Each record spans enough physical lines of 78 data characters, e.g. total width 200
         ' gives 3 lines.
         Dim linenum As Double = Math.Ceiling(sline / 78)
-        Dim dat As New StreamWriter(datfile, False, Encoding.GetEncoding(rencode))
+        dat = New StreamWriter(datfile, False, Encoding.GetEncoding(rencode))
 
         dat.WriteLine(curname)
 
@@ -320,8 +323,10 @@ Partial Module allsubs
             dat.WriteLine(curname)
         Loop
 
-        dat.Close()
-        rec.Close()
+        Finally
+            If dat IsNot Nothing Then dat.Close()
+            rec.Close()
+        End Try
 
         Return True
     End Function
