@@ -37,7 +37,7 @@ Partial Module allsubs
         Dim fld2chg$ = Trim(MainFrame.curLstObj.Columns(4).text)
         Dim logittype$ = ""
         If MainFrame.curLstObj.SelectedItems.count = 1 And _
-        MainFrame.curFormObj.SelectedItems(0).SubItems.Count >= 5 Then
+        MainFrame.curLstObj.SelectedItems(0).SubItems.Count >= 5 Then
             logittype = Trim(MainFrame.curLstObj.SelectedItems(0).SubItems(4).Text.ToUpper)
         End If
         Dim newds$ = ""
@@ -141,6 +141,7 @@ Partial Module allsubs
         ' Each number is wrapped in "*" so that 1 does not match 12: "*3*12*" does not contain
         ' "*1*".
         Dim allvidx$ = "*" & joinListViewVarName(MainFrame.curLstObj, 0, "*", False) & "*" '列表现有变量
+        If vidxs = "" Then Exit Sub
         Dim ivArgs$() = Split(vidxs, " ")
         For ii = 0 To UBound(ivArgs)
             ivar = CInt(ivArgs(ii))
