@@ -5,6 +5,7 @@ Imports System.IO
 Imports Microsoft.VisualBasic.FileIO
 Partial Module allsubs
     Public ssid As String
+    Private lastCondMenu As ContextMenuStrip
 
     Public Function saveDtmg(ByVal outdata As String) As Boolean
         '因没有被改变而不用存盘
@@ -25,6 +26,9 @@ Partial Module allsubs
                 End Select
             End If
         Else
+            If chkdatastepExist(outdata, n) = False Then
+                Return False
+            End If
             n = a0.ndtmg + 1 ' 存为新表
         End If
         MainFrame.curFormObj.thisDtmgNumber = n
@@ -88,7 +92,7 @@ Partial Module allsubs
             Dim tbltable As String = ""
             For j = 1 To a0.ntable
                 Dim ss() As String = Split(a0.strtbtitle(j), Chr(0))
-                tbltable = tbltable & "|" & ss(1)
+                If j <> MainFrame.curFormObj.thisTableNumber Then tbltable = tbltable & "|" & ss(1)
             Next
             tbltable = tbltable & "|"
             If InStr(tbltable, "|" & wrkname & "|", CompareMethod.Text) > 0 Then
@@ -149,6 +153,7 @@ Partial Module allsubs
     '用excel打开xls档，将第一张表存成制表符分隔的txt档
     Public Function xls2txt(xlsfname As String, txtfname As String) As Boolean
         On Error Resume Next
+        If File.Exists(txtfname) Then File.Delete(txtfname)
         Dim iapp As Object = CreateObject("Excel.Application")
         Thread.Sleep(10 * 100)
         Dim ibkk As Object = GetObject(xlsfname)
@@ -185,7 +190,9 @@ Partial Module allsubs
     Public Sub sltcondition(ByRef theObj As Object)
         On Error Resume Next
         MainFrame.curPopSltObj = theObj
+        If lastCondMenu IsNot Nothing Then lastCondMenu.Dispose()
         Dim cms As New ContextMenuStrip
+        lastCondMenu = cms
         cms.Items.Add("输入条件：")
         cms.Items.Add("  变量是否缺失", Nothing, AddressOf sltcond_missing)
         cms.Items.Add("  变量取值范围", Nothing, AddressOf sltcond_range)
