@@ -455,7 +455,7 @@ BadSearch:
         For k = 0 To theListview.items.count - 1
             ss = theListview.items(k).subitems(1).text.trim
             If (theListview.items(k).subitems.count > theSubitemNumber) And (ss > " ") Then
-                If ap = "" Then
+                If first = "" Then
                     first = ss
                     ap = theListview.items(k).subitems(theSubitemNumber).text.trim
                 Else
