@@ -3,6 +3,7 @@ Public Class cond_compare
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
 
         getCondExpression()
+        If Not condOk Then Exit Sub
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
@@ -15,6 +16,7 @@ Public Class cond_compare
     ''' in row 1 and OR, "bmi", "&lt;", "ht", ")" in row 2 give "(AGE&gt;=WT | BMI&lt;HT)".
     ''' </summary>
     Private Sub getCondExpression()
+        condOk = False
         Dim lefts, rights As Integer
         lefts = 0
         rights = 0
@@ -205,6 +207,7 @@ Public Class cond_compare
         txtcond.Text = cexpr
         ' Repaints at once, so a preview from the label click shows without waiting.
         txtcond.Refresh()
+        condOk = True
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
@@ -277,6 +280,7 @@ Public Class cond_compare
     End Sub
 
     Private sortvname As Boolean
+    Private condOk As Boolean
 
     Private Sub lstvars_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lstvars.ColumnClick
         ' Only the name column sorts. Clicking it again goes back to column 0, the load order.
