@@ -1,10 +1,16 @@
 Public Class cond_missing
 
     ''' <summary>
+    ''' True when the last call to getCondExpression passed every check.
+    ''' </summary>
+    Private condOk As Boolean
+
+    ''' <summary>
     ''' The built condition is left in txtcond.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Call getCondExpression()
+        If Not condOk Then Exit Sub
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -16,6 +22,7 @@ Public Class cond_missing
     ''' with no gap, and each later row needs the and/or box of the row above it.
     ''' </summary>
     Private Sub getCondExpression()
+        condOk = False
         ' Each opening box adds 1 for "(" and 2 for "((", and each closing box adds 1 for ")" and
         ' 2 for "))". For example, "((" on row 1 with ")" on rows 2 and 3 gives nl = 2 and nr = 2,
         ' so the check passes. Only the two totals are compared, not where the brackets sit.
@@ -187,6 +194,7 @@ Public Class cond_missing
         ' label click.
         txtcond.Text = cond
         txtcond.Refresh()
+        condOk = True
     End Sub
 
     ''' <summary>
