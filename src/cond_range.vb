@@ -4,8 +4,11 @@
 ''' </summary>
 Public Class cond_range
 
+    Private condOk As Boolean
+
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         getCondExpression()
+        If Not condOk Then Exit Sub
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
@@ -16,6 +19,7 @@ Public Class cond_range
     ''' its previous text.
     ''' </summary>
     Private Sub getCondExpression()
+        condOk = False
         Dim lf As Integer = 0
         Dim rf As Integer = 0
         If cbxvar1.Text = "(" Then lf = lf + 1
@@ -242,6 +246,7 @@ Public Class cond_range
         End If
         txtcond.Text = expr
         txtcond.Refresh()
+        condOk = True
     End Sub
 
     ''' <summary>
@@ -539,6 +544,9 @@ Public Class cond_range
         ' group: (A | B | C) & D.
         If (chkor1.Checked And chkor2.Checked) AndAlso (cbxvar1.Text.Trim = "" And cbxvar2.Text.Trim = "" And cbxvar3.Text.Trim = "") Then
             cbxvar1.Text = "("
+            cbxvar3s.Text = ")"
+        ElseIf (chkand1.Checked And chkor2.Checked) AndAlso (cbxvar1.Text.Trim = "(" And cbxvar2s.Text.Trim = ")" And cbxvar2.Text.Trim = "" And cbxvar3.Text.Trim = "") Then
+            cbxvar1.Text = "(("
             cbxvar3s.Text = ")"
         End If
 

@@ -200,11 +200,14 @@ Public Class TableTests
                                                                         d.txtc11.Text = "30"
                                                                         d.cbxvar1.Text = bracket
                                                                         d.OK_Button.PerformClick()
+                                                                        '括号不配对时对话框不关闭, 只能取消
+                                                                        If d.Visible Then d.Cancel_Button.PerformClick()
                                                                     End Sub)
                 Assert.Equal({"输入条件：", "变量是否缺失", "变量取值范围", "两变量比较"}, m.Items.Cast(Of ToolStripItem).Select(Function(x) x.Text.Trim).ToArray())
-                '括号不配对: 提示, 条件为空
+                '括号不配对: 提示, 对话框留着, 取消后条件为空
                 ageFrom30("(")
                 Click(m, "变量取值范围")
+                Assert.Equal(DialogResult.Cancel, Forms.cond_range.DialogResult)
                 Assert.Equal("", f.cbxpopslt.Text)
                 Assert.Equal({"左刮号与右刮号不相称！"}, Messages.ToArray())
                 '取值范围: AGE >= 30, 缺失值除外
