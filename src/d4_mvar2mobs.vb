@@ -98,6 +98,7 @@ Public Class d4_mvar2mobs
             Next
             For j = 0 To UBound(tmpvkeep)
                 Dim dsname As String = tmpvkeep(j)
+                If dsname = "" Then Continue For
                 varIdx = str2LvwIndex(dsname, lstvars, 1)
                 If varIdx >= 0 Then
                     lstvars.Items(varIdx).SubItems(4).Text = "Y"
