@@ -14,6 +14,7 @@ Public Class d8_varstat
     Private sltnvHt As Integer
 
     Private sortvname As Boolean = False
+    Private lastTimeMenu As ContextMenuStrip
 
     '重新调整位置 & 大小
     Private Sub me_sizeChange(sender As Object, e As EventArgs) Handles Me.Resize
@@ -70,14 +71,14 @@ Public Class d8_varstat
                 Next
             End If
 
-            txtvpref.Text = strmacdata(3)
-
             cbxtime.Items.Clear()
 
             If strmacdata(4) = "REG" Then chkreg.Checked = True
             If strmacdata(4) = "PFL" Then chkprofile.Checked = True
             If strmacdata(4) = "AOV" Then chkanova.Checked = True
             If strmacdata(4) = "CHG" Then chkpair.Checked = True
+
+            txtvpref.Text = strmacdata(3)
 
             ' This runs after the method radio is set, because setoptions, fired by
             ' CheckedChanged, resets cbxtime to its default first.
@@ -321,7 +322,9 @@ Public Class d8_varstat
     End Sub
     Private Sub lsttime_mouseRclick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lsttime.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
+            If lastTimeMenu IsNot Nothing Then lastTimeMenu.Dispose()
             Dim objCMS As New ContextMenuStrip
+            lastTimeMenu = objCMS
             objCMS.Items.Add("添加", Nothing, Sub() addtime())
             If Me.lsttime.SelectedItems.Count >= 1 Then
                 objCMS.Items.Add("修改", Nothing, Sub() changeTime())
