@@ -234,7 +234,7 @@ Public Class databook
             Dim dsname = fname2name(fn)
             ' Dots are put on both sides so only a whole extension matches. "xlsx" gives ".xlsx.",
             ' which is not found, and an empty extension gives "..". The match ignores case.
-            If InStr(1, ".xls.dat.csv.txt.epd", "." & fext & ".", CompareMethod.Text) > 0 Then
+            If InStr(1, ".xls.dat.csv.txt.epd.", "." & fext & ".", CompareMethod.Text) > 0 Then
                 ' Files whose name contains "variables.xls" are not listed as data. They are shown
                 ' in the variables column of their dataset instead.
                 If InStr(fname, "variables.xls", CompareMethod.Text) <= 0 Then
