@@ -8,6 +8,17 @@ Public Class dataview
     Private showAll As Boolean
     Private t() As String
     Private delColumns As String
+    Private lastMenu As ContextMenuStrip
+
+    Private Sub keepMenu(ByVal m As ContextMenuStrip)
+        If lastMenu IsNot Nothing Then lastMenu.Dispose()
+        lastMenu = m
+    End Sub
+
+    Private Function cellText(ByVal lv As ListViewItem, ByVal k As Integer) As String
+        If k < lv.SubItems.Count Then Return lv.SubItems(k).Text
+        Return ""
+    End Function
 
 
     Public Sub formload(ByVal tdtFilename As String, Optional ByVal reload As Boolean = False, Optional ByVal txtfname As String = "")
@@ -28,6 +39,7 @@ L0:
         If Not swwrite Then
             MsgBox("数据文件已打开，正在被其它程序使用，请先关闭后再打开它！")
             Me.Close()
+            Exit Sub
         End If
         On Error Resume Next
         curFile = tdtFilename
@@ -74,7 +86,7 @@ L0:
         End If
         t_read.Close()
         ' Skip trailing blank lines so that maxNum points at the last line with content.
-        Do While Trim(t(maxNum)) = ""       '不知为何，最后的行号总是指向最后一个空行
+        Do While maxNum > 0 AndAlso Trim(t(maxNum)) = ""       '不知为何，最后的行号总是指向最后一个空行
             maxNum -= 1
         Loop
         ' When the first line of an EPD file is a number, that many extra lines plus the number
@@ -153,13 +165,13 @@ L0:
  
     Private WithEvents sl As MyListener
     Private Sub sl_MyScroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles sl.MyScroll
-        If lstdata.TopItem.Index > curNum - 200 Then showmorelines(False)
+        If lstdata.TopItem IsNot Nothing AndAlso lstdata.TopItem.Index > curNum - 200 Then showmorelines(False)
     End Sub
     Private Sub dataview_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The form starts at 90% of the primary screen's working area.
         Me.Width = Screen.PrimaryScreen.WorkingArea.Width * 0.9
         Me.Height = Screen.PrimaryScreen.WorkingArea.Height * 0.9
-        If Me.Width < 1080 And Screen.PrimaryScreen.WorkingArea.Width >= 1050 Then Me.Width = 1050
+        If Me.Width < 1050 And Screen.PrimaryScreen.WorkingArea.Width >= 1050 Then Me.Width = 1050
         If Me.Height < 750 And Screen.PrimaryScreen.WorkingArea.Height >= 750 Then Me.Height = 750
         sl = New MyListener(lstdata)
     End Sub
@@ -192,6 +204,7 @@ L0:
     Private Sub lstdata_rClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstdata.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Dim mnuStrip1 As New ContextMenuStrip
+            keepMenu(mnuStrip1)
             mnuStrip1.Items.Add("刷新", Nothing, Sub() reloadfile())
             If lstdata.SelectedItems.Count > 0 Then mnuStrip1.Items.Add("删除所选的数据行", Nothing, Sub() delSltTxtlines())
             If lstdata.Items.Count > 0 Then mnuStrip1.Items.Add("清除所有的数据行", Nothing, Sub() cleartxtlines())
@@ -229,8 +242,9 @@ L0:
         If lstdata.Items.Count = 0 Then Exit Sub
         sltcolumn = e.Column
         ' Date sorting is offered only when the first row's cell in this column parses as a date.
-        Dim dateType = IsDate(lstdata.Items(0).SubItems(sltcolumn).Text)
+        Dim dateType = sltcolumn < lstdata.Items(0).SubItems.Count AndAlso IsDate(lstdata.Items(0).SubItems(sltcolumn).Text)
         Dim mnuStrip1 As New ContextMenuStrip
+        keepMenu(mnuStrip1)
         If sltcolumn >= 0 Then
             mnuStrip1.Items.Add("删除本列", Nothing, Sub() deleteColumn())
             mnuStrip1.Items.Add("修改本列标题", Nothing, Sub() changeName())
@@ -325,13 +339,17 @@ L0:
         On Error Resume Next
         ' The output is tab-separated text in the rencode encoding, whatever extension is chosen.
         Dim t_write As New IO.StreamWriter(txtfname, False, System.Text.Encoding.GetEncoding(rencode))
+        If t_write Is Nothing Then
+            MsgBox("无法写入 " & txtfname)
+            Exit Sub
+        End If
         t_write.WriteLine(ss)
         For i = 0 To n_rows
             itm = CInt(ssn(0))
-            ss = lstdata.Items(i).SubItems(itm).Text
+            ss = cellText(lstdata.Items(i), itm)
             For j = 1 To UBound(ssn)
                 itm = CInt(ssn(j))
-                ss &= vbTab & lstdata.Items(i).SubItems(itm).Text
+                ss &= vbTab & cellText(lstdata.Items(i), itm)
             Next j
             t_write.WriteLine(ss)
             ' Update the title every 100 rows, when i + 1 is a multiple of 100.
