@@ -29,7 +29,7 @@ Public Class dlm2Data
         Me.Height = System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height * 0.9
         ' On small screens width and height are raised to 1050 and 750 where the screen allows;
         ' e.g. a working width of 1150 gives 1035, raised to 1050.
-        If Me.Width < 1080 And System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width >= 1050 Then
+        If Me.Width < 1050 And System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width >= 1050 Then
             Me.Width = 1050
         End If
         If Me.Height < 750 And System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height >= 750 Then
@@ -151,7 +151,7 @@ Public Class dlm2Data
                 linesRead = iLine - 1
             Else
                 readAll = True
-                txtline = Split(file.ReadToEnd(), vbCrLf)  'read everything
+                txtline = Split(file.ReadToEnd().Replace(vbCrLf, vbLf).Replace(vbCr, vbLf), vbLf)  'read everything
                 linesRead = UBound(txtline)
                 For iLine = 0 To linesRead
                     lsttxtline.Items.Add(txtline(iLine))
@@ -397,7 +397,8 @@ Public Class dlm2Data
 
         On Error Resume Next
         Dim iLine1, iLine2, nExtra, empty As Integer
-        iLine1 = lvw.Items.Count + obs1line
+        iLine1 = obs1line
+        If lvw.Items.Count > 0 Then iLine1 = CInt(lvw.Items(lvw.Items.Count - 1).Text) + obs1line
         iLine2 = linesRead
         ' lastline 0 means no last line was chosen, so all loaded lines are used.
         If lastline > 0 Then iLine2 = Min(iLine2, lastline)
@@ -429,11 +430,11 @@ Public Class dlm2Data
                 End If
             Next
         Else
-            ' When the new last line is above the rows shown, rows after it are removed at one
-            ' fixed index, since each removal moves the later rows up.
-            For j = iLine2 To iLine1
-                lvw.Items.RemoveAt(iLine2 - obs1line + 1)
-            Next
+            ' When the new last line is above the rows shown, rows after it are removed from the
+            ' end, judged by their row labels.
+            Do While lvw.Items.Count > 0 AndAlso CInt(lvw.Items(lvw.Items.Count - 1).Text) > iLine2 - obs1line + 1
+                lvw.Items.RemoveAt(lvw.Items.Count - 1)
+            Loop
         End If
         If nExtra > 0 Then
             MsgBox(CStr(nExtra) & " 数据行有不同的字段数，行号为：" & vbCrLf & err0)
@@ -463,9 +464,8 @@ Public Class dlm2Data
         Dim cmenu As New System.Windows.Forms.ContextMenuStrip
         ' Column 0 holds row numbers and gets no menu.
         If sltcolumn > 0 Then
-            ' The count includes the row-number column, so this means at least one data column is
-            ' left.
-            If lvw.Columns.Count > 1 Then  'delete column
+            ' nOutCol counts the data columns still kept, so at least one data column is left.
+            If nOutCol > 1 Then  'delete column
                 cmenu.Items.Add("删除本列", Nothing, AddressOf deleteColumn)
             End If
             cmenu.Items.Add("修改本列标题", Nothing, AddressOf changeName)
@@ -768,6 +768,11 @@ Public Class dlm2Data
             If readAll = False And rowChanged = False And fldChange And txtfname > "" Then
                 Dim file As New StreamReader(txtfname, System.Text.Encoding.GetEncoding(rencode))
                 Dim newfile As New StreamWriter(savedir & "\" & outxlsname, False, System.Text.Encoding.GetEncoding(rencode))
+                If newfile Is Nothing Then
+                    file.Close()
+                    MsgBox("无法写入文件：" & outxlsname)
+                    Exit Sub
+                End If
                 Dim thesavedline As String
                 Dim i As Integer
                 ' Skips the header and any lines above the first data row.
@@ -799,7 +804,7 @@ Public Class dlm2Data
                         StatusStrip1.Refresh()
                     End If
                     If lastline > 0 Then
-                        If n >= lastline Then Exit Do
+                        If n >= lastline - obs1line + 1 Then Exit Do
                         Continue Do
                     End If
                 Loop
@@ -810,6 +815,10 @@ Public Class dlm2Data
                 ' Otherwise the rows written are exactly those shown in lvw, without the blank
                 ' lines showdata skipped.
                 Dim newfile As New StreamWriter(savedir & "\" & outxlsname, False, System.Text.Encoding.GetEncoding(rencode))
+                If newfile Is Nothing Then
+                    MsgBox("无法写入文件：" & outxlsname)
+                    Exit Sub
+                End If
                 newfile.WriteLine(txtHead1) 'save the varname to the first line
                 Dim i, j As Integer
                 Dim thesavedline As String = ""
@@ -870,6 +879,7 @@ Public Class dlm2Data
         End If
 
         If lvw.Items.Count > 0 And (txtfname = "" Or rowChanged Or fldChange) Then
+            menuSave2.Enabled = True
             menuSave2.Text = "保存到：" & outxlsname
         End If
     End Sub
