@@ -13,9 +13,6 @@ Public Class matchsetting
     End Sub
 
     Private Sub matchsetting_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        chkdup1.Checked = True
-        chkdup2.Checked = False
-
         ' Spaces align the columns only in a fixed-width font; txtdupid uses Courier New.
         Dim t1 As String = "Eg.  File I:  line   ID      File II:  line   ID" & vbNewLine
         t1 = t1 + "                1    ID01              11     ID01" & vbNewLine
@@ -25,6 +22,9 @@ Public Class matchsetting
         txt1 = t1 + vbNewLine + "文件1的第一行与文件2的第11行匹配； 文件1的第2行与文件2的第12行匹配; 输出2行 ID01"
 
         txt2 = t1 + vbNewLine + "文件1的第一行与文件2的第11行匹配； 文件1的第2行再与文件2的第11行匹配; 输出2行 ID01"
+
+        chkdup1.Checked = True
+        chkdup2.Checked = False
     End Sub
 
     ''' <summary>
