@@ -17,12 +17,12 @@ Public Class textMatch
     Dim cOrder(), cOrder2() As Integer
 
     Private Sub mybase_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        ' The window starts at 90% of the working area. If that is under 1080 wide and the working
+        ' The window starts at 90% of the working area. If that is under 1050 wide and the working
         ' area is at least 1050, it is widened to 1050. For example, a width of 1100 gives 990,
         ' which becomes 1050. Height follows the same rule with 750.
         Me.Width = Screen.PrimaryScreen.WorkingArea.Width * 0.9
         Me.Height = Screen.PrimaryScreen.WorkingArea.Height * 0.9
-        If Me.Width < 1080 And Screen.PrimaryScreen.WorkingArea.Width >= 1050 Then
+        If Me.Width < 1050 And Screen.PrimaryScreen.WorkingArea.Width >= 1050 Then
             Me.Width = 1050
         End If
         If Me.Height < 750 And Screen.PrimaryScreen.WorkingArea.Height >= 750 Then
@@ -75,6 +75,7 @@ L0:
             ' set before the content checks below, so this also holds after an empty-file or
             ' unknown-format message.
             If StrComp(thetxtfile, fname, CompareMethod.Text) = 0 And thetxtfile > "" Then
+                myReader.Close()
                 Exit Sub
             End If
             fname = thetxtfile
@@ -86,6 +87,7 @@ L0:
             line1txt = Trim(myReader.ReadLine())
             If line1txt = "" Then
                 MsgBox(thetxtfile + " 是空文件")
+                myReader.Close()
                 Exit Sub
             End If
 
@@ -93,6 +95,7 @@ L0:
             delim = getDelim(line1txt)
             If delim = "" Then
                 MsgBox("文件格式不明！")
+                myReader.Close()
                 Exit Sub
             End If
 
@@ -111,6 +114,7 @@ L0:
 
         ElseIf idx = 2 Then
             If StrComp(thetxtfile, fname2, CompareMethod.Text) = 0 And thetxtfile > "" Then
+                myReader.Close()
                 Exit Sub
             End If
 
@@ -123,6 +127,7 @@ L0:
             line1txt2 = Trim(myReader.ReadLine())
             If line1txt2 = "" Then
                 MsgBox(thetxtfile + " 是空文件")
+                myReader.Close()
                 Exit Sub
             End If
 
@@ -130,6 +135,7 @@ L0:
             delim2 = getDelim(line1txt2)
             If delim2 = "" Then
                 MsgBox("文件格式不明！")
+                myReader.Close()
                 Exit Sub
             End If
 
@@ -247,7 +253,7 @@ L0:
         sltcolumn = e.Column
         curlvw = 1
         ' Date sorting is offered only when the first row's cell in this column parses as a date.
-        isDateCol = IsDate(lvw.Items(0).SubItems(sltcolumn).Text)
+        isDateCol = sltcolumn < lvw.Items(0).SubItems.Count AndAlso IsDate(lvw.Items(0).SubItems(sltcolumn).Text)
 
         Dim contextMenu As ContextMenuStrip = New ContextMenuStrip
 
@@ -288,7 +294,7 @@ L0:
 
         sltcolumn2 = e.Column
         curlvw = 2
-        isDateCol = IsDate(lvw2.Items(0).SubItems(sltcolumn2).Text)
+        isDateCol = sltcolumn2 < lvw2.Items(0).SubItems.Count AndAlso IsDate(lvw2.Items(0).SubItems(sltcolumn2).Text)
 
 
         Dim contextMenu As ContextMenuStrip = New ContextMenuStrip
@@ -331,14 +337,26 @@ L0:
             ' aligned with headers. colReorder records that index order has changed.
             lvw.Columns.RemoveAt(sltcolumn)
             colReorder = True
+            If sltcolumn = idcol Then
+                id = ""
+                idcol = -1
+            ElseIf sltcolumn < idcol Then
+                idcol = idcol - 1
+            End If
             For k = 0 To lvw.Items.Count() - 1
-                lvw.Items(k).SubItems.RemoveAt(sltcolumn)
+                If sltcolumn < lvw.Items(k).SubItems.Count Then lvw.Items(k).SubItems.RemoveAt(sltcolumn)
             Next
         Else
             lvw2.Columns.RemoveAt(sltcolumn2)
             colReorder2 = True
+            If sltcolumn2 = idcol2 Then
+                id2 = ""
+                idcol2 = -1
+            ElseIf sltcolumn2 < idcol2 Then
+                idcol2 = idcol2 - 1
+            End If
             For k = 0 To lvw2.Items.Count() - 1
-                lvw2.Items(k).SubItems.RemoveAt(sltcolumn2)
+                If sltcolumn2 < lvw2.Items(k).SubItems.Count Then lvw2.Items(k).SubItems.RemoveAt(sltcolumn2)
             Next
         End If
     End Sub
@@ -515,6 +533,7 @@ L0:
             For c As Integer = lvw.Columns.Count To lvw2.Columns.Count - 1
                 lvw.Columns.Add(lvw2.Columns(cOrder2(c)).Text)
             Next
+            Call setColOrder(1)
         End If
 
         ' If either table has moved or deleted columns, display order differs from index order.
@@ -628,7 +647,7 @@ L0:
                 n = n + 1
             End If
             If m > k2 Then
-                tstr = ncomp - m & " / " & ncomp & " 已完成"
+                tstr = m & " / " & ncomp & " 已完成"
                 lineout.Text = tstr
                 StatusStrip1.Refresh()
             End If
@@ -774,7 +793,7 @@ L0:
                 n = n + 1
             End If
             If m > k1 Then
-                tstr = ncomp - m & " / " & ncomp & " 已完成"
+                tstr = m & " / " & ncomp & " 已完成"
                 lineout.Text = tstr
                 StatusStrip1.Refresh()
             End If
@@ -1218,11 +1237,11 @@ L0:
         writerOut.WriteLine(intXls)
 
         For i = 0 To lvw.Items.Count - 1
-            intXls = lvw.Items(i).SubItems(cOrder(0)).Text
+            intXls = If(cOrder(0) < lvw.Items(i).SubItems.Count, lvw.Items(i).SubItems(cOrder(0)).Text, " ")
             For j = 1 To lvw.Columns.Count - 1
                 ' Rows with fewer cells than there are columns get one space per missing cell, so
                 ' every line has the same number of tabs.
-                If j < lvw.Items(i).SubItems.Count Then
+                If cOrder(j) < lvw.Items(i).SubItems.Count Then
                     intXls &= vbTab & lvw.Items(i).SubItems(cOrder(j)).Text
                 Else
                     intXls &= vbTab & " "
