@@ -25,7 +25,7 @@ Public Class textTrim
         ' room. Example: a 1150-wide area gives 1035, raised to 1050.
         Me.Width = Screen.PrimaryScreen.WorkingArea.Width * 0.9
         Me.Height = Screen.PrimaryScreen.WorkingArea.Height * 0.9
-        If Me.Width < 1080 And Screen.PrimaryScreen.WorkingArea.Width >= 1050 Then
+        If Me.Width < 1050 And Screen.PrimaryScreen.WorkingArea.Width >= 1050 Then
             Me.Width = 1050
         End If
         If Me.Height < 750 And Screen.PrimaryScreen.WorkingArea.Height >= 750 Then
@@ -85,7 +85,7 @@ Public Class textTrim
         clptxtlines = Split(clipTxt, vbCrLf)
         ReDim Preserve txtline(maxlines + UBound(clptxtlines) + 1)
         ' Setting -1 lets the first pasted line land at index 0 when nothing is stored.
-        If maxlines = 0 Then
+        If maxlines = 0 AndAlso lsttxtline.Items.Count = 0 Then
             maxlines = -1
         End If
         For i = 0 To UBound(clptxtlines)
@@ -242,7 +242,7 @@ L0:
         If lsttxtline.SelectedIndex >= 0 Then
             lvw.Items.Clear()
             lvw.Columns.Clear()
-            varline = lsttxtline.SelectedIndex
+            varline = Split(lsttxtline.SelectedItem.ToString(), ":")(0)
             obs1line = -1
             lastline = 0
             showlvwColumn(txtline(varline), False)
@@ -251,7 +251,7 @@ L0:
     Sub setobs1()
         ' The data start must lie below the header line; with no header the columns are built from
         ' this line and named V1 to Vn.
-        If lsttxtline.SelectedItems.Count = 1 AndAlso lsttxtline.SelectedIndex > varline Then
+        If lsttxtline.SelectedItems.Count = 1 AndAlso CInt(Split(lsttxtline.SelectedItem.ToString(), ":")(0)) > varline Then
             lvw.Items.Clear()
             ' obs1line is taken from the item's prefix, not its list position.
             obs1line = Split(lsttxtline.SelectedItem.ToString(), ":")(0)
@@ -264,7 +264,7 @@ L0:
         End If
     End Sub
     Sub setobsn()
-        If lsttxtline.SelectedItems.Count = 1 AndAlso lsttxtline.SelectedIndex >= obs1line Then
+        If lsttxtline.SelectedItems.Count = 1 AndAlso CInt(Split(lsttxtline.SelectedItem.ToString(), ":")(0)) >= obs1line Then
             Dim ln1 As String = Split(lsttxtline.SelectedItem.ToString(), ":")(0)
             If ln1 <> lastline Then
                 ' When the file was not read in full, the user confirms before the last line is
@@ -470,8 +470,9 @@ L0:
         Next i
         inFname.Text = txtfile0 & " " & curlines & " 行被读取 "
         StatusStrip1.Refresh()
-        ' Also extends the preview when no last line is set, since showdata then ends at curlines.
-        showdata()
+        ' Once a data start is set, also extends the preview when no last line is set, since
+        ' showdata then ends at curlines.
+        If obs1line >= 0 Then showdata()
     End Sub
     ''' <summary>
     ''' When the top visible item comes within 200 of the last listed line, 500 more are listed.
@@ -487,9 +488,9 @@ L0:
         sltcolumn = e.Column
         Dim CxtMenu As New ContextMenuStrip
         ' Column 0 holds row numbers and gets no menu items; deleting is offered only while more
-        ' than one column exists.
+        ' than one output column remains.
         If sltcolumn > 0 Then
-            If lvw.Columns.Count > 1 Then
+            If nOutCol > 1 Then
                 CxtMenu.Items.Add("删除本列", Nothing, AddressOf deleteColumn)
             End If
             CxtMenu.Items.Add("修改本列标题", Nothing, AddressOf changeName)
@@ -691,7 +692,7 @@ L0:
             OpenFileDialog1.ValidateNames = True
             OpenFileDialog1.ShowDialog()
             Dim filename As String = OpenFileDialog1.FileName.ToString().Trim
-            If fname2extension(filename) = "" Then filename = filename & ".xls"
+            If filename > "" AndAlso fname2extension(filename) = "" Then filename = filename & ".xls"
             If filename > "" Then
                 If IO.File.Exists(filename) Then
                     If MsgBox(filename & " 已存在，你要覆盖它吗？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
@@ -822,6 +823,7 @@ L0:
             Dim sro As New System.IO.StreamReader(txtfile0, System.Text.Encoding.GetEncoding(rencode))
             ' The output is written in the same encoding the input was read with.
             Dim srw As New IO.StreamWriter(outxlsname, False, System.Text.Encoding.GetEncoding(rencode))
+            If srw Is Nothing Then sro.Close() : menuOfname.Text = "保存" : MsgBox("无法写入文件：" & outxlsname) : Exit Sub
 
             ' Skips the first obs1line lines of the file before the records start.
             For i As Integer = 0 To obs1line - 1
@@ -854,10 +856,10 @@ L0:
                     outRecords.Text = "输出记录数：" & CStr(obs)
                     StatusStrip1.Refresh()
                 End If
-                ' In this path lastline is compared with the count of records written, and the
-                ' loop stops once that many are out.
+                ' In this path the count of records written is compared with the number of lines
+                ' from obs1line to lastline, and the loop stops once that many are out.
                 If lastline > 0 Then
-                    If obs >= lastline Then Exit Do
+                    If obs >= lastline - obs1line + 1 Then Exit Do
                 End If
             Loop
             sro.Close()
@@ -866,6 +868,7 @@ L0:
 
         ElseIf txtfname = "" Or readAll = True Then  '已读入文本
             Dim srw As New IO.StreamWriter(outxlsname, False, System.Text.Encoding.GetEncoding(rencode))
+            If srw Is Nothing Then menuOfname.Text = "保存" : MsgBox("无法写入文件：" & outxlsname) : Exit Sub
             srw.WriteLine(txtline2)
 
             Dim obs As Integer = 0
@@ -874,9 +877,10 @@ L0:
             txtRecrd = ""
             Dim maxln As Integer = maxlines
             If lastline > 0 Then maxln = lastline
-            ' In memory the records are txtline indexes obs1line to maxln, ending at lastline when
-            ' one is set.
+            ' In memory the records are the non-blank txtline indexes obs1line to maxln, ending at
+            ' lastline when one is set.
             For iobs As Integer = obs1line To maxln
+                If txtline(iobs).Trim = "" Then Continue For
                 txtline1 = removeQuotedDlm(txtline(iobs), txtdelim, dlmrep)
                 If txtdelim <> vbTab Then txtline1 = txtline1.Replace(vbTab, "")
                 txtfields = Split(CStr(obs) & txtdelim & txtline1, txtdelim)
