@@ -383,6 +383,8 @@ Public Class var_categorize
                 a0.vtxt(a0.nnv) = q5var(ff, stvar, ovname, ovlbl)
                 MainFrame.varvw.addNewVariable(a0.nnv, True)
             End If
+            ' An empty percentile only unchecks the box, as an empty cut-point list does below.
+            If chkpctl.Checked AndAlso txtpctl.Text.Trim = "" Then chkpctl.Checked = False
             If chkpctl.Checked Then
                 ff = lblnewnamepctl.Text.ToString.ToUpper
                 If ntmpv > 1 Then
@@ -427,6 +429,16 @@ Public Class var_categorize
                     ' pass.
                     chkcutpoints.Checked = False
                 End If
+            End If
+            If chksegments.Checked Then
+                ' The segment code is rebuilt for this source variable and its cut-point name.
+                Dim oldlblname As String = lbloldvname.Text
+                Dim oldcsname As String = lblnewnamecutpoints.Text
+                lbloldvname.Text = ovname
+                lblnewnamecutpoints.Text = ff
+                chksegments_CheckedChanged(chksegments, EventArgs.Empty)
+                lbloldvname.Text = oldlblname
+                lblnewnamecutpoints.Text = oldcsname
             End If
             If chksegments.Checked Then  ''生成切点所分段的连续性变量
                 Dim lblcode1 = lblcodesegment1.Text
@@ -675,6 +687,7 @@ Public Class var_categorize
     Private Sub chksegments_CheckedChanged(sender As Object, e As EventArgs) _
             Handles chksegments.CheckedChanged
         If chksegments.Checked Then
+            chkcutpointsorder()
             Dim cp() As String = Split(txtcutpoints.Text.Trim, ",")
             Dim n = UBound(cp)
             ' n is the index of the last cut point, so only one cut point (n = 0, two segments) or
