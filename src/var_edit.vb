@@ -179,18 +179,18 @@ Public Class var_edit
             Dim cond1x As String = txtcond1.Text.Trim
             If chkna1.Checked Then
                 cond1 = "is.na(" & vname & ")"
-            Else
+            ElseIf txtcond1.Text.Trim > "" Then
                 ' The typed condition is appended straight to the name, so ">100" gives "AGE>100".
                 cond1 = vname & txtcond1.Text.Trim
             End If
             If chkna2.Checked Then
                 cond2 = "is.na(" & vname & ")"
-            Else
+            ElseIf txtcond2.Text.Trim > "" Then
                 cond2 = vname & txtcond2.Text.Trim
             End If
             If chkna3.Checked Then
                 cond3 = "is.na(" & vname & ")"
-            Else
+            ElseIf txtcond3.Text.Trim > "" Then
                 cond3 = vname & txtcond3.Text.Trim
             End If
 
