@@ -348,8 +348,8 @@ Public Class var_ftransform
         Dim tp As String
         Dim vt As String
         Dim vv As String
-        ' When no transform was ever checked, the form closes without creating anything.
-        If IsNothing(curchk) Then
+        ' When no transform is checked, the form closes without creating anything.
+        If IsNothing(curchk) OrElse Not curchk.Checked Then
             Me.Close()
             Exit Sub
         Else
@@ -516,10 +516,10 @@ Public Class var_ftransform
                             MainFrame.varvw.addNewVariable(a0.nnv, True)
                         Next
                     End If
-                    ' Each date part was registered inside the loop. Clearing cmd keeps the shared
-                    ' registration below from adding another variable, and the empty cmd also ends
-                    ' the save there.
+                    ' Each date part was registered inside the loop, so the shared registration
+                    ' below is skipped and the loop moves on to the next selected variable.
                     cmd = ""
+                    Continue For
                 Case "chkchgtype"
                     If numcode Then
                         cmd = "as.numeric(as.character(" + vv + "))"
