@@ -11,13 +11,13 @@ Public Class var_recode
 
         Dim p As Integer, c1 As String, c2 As String, c22 As String, c3 As String, c33 As String
         Dim v1 As Integer = lstoldcode.Items.Count
-        Dim vl(20) As String
+        Dim vl(v1) As String
         c1 = lstoldcode.Items.Item(0).ToString.Trim
         c2 = lstnewcode.Items.Item(0).ToString.Trim
         c22 = c1 : c33 = c2
 
 
-        If c2 = "." Then c2 = "NA"
+        If c2 = "." Then c2 = "NA" : c33 = "NA"
         ' "." stands for missing. Non-numeric codes are quoted so the command treats them as text.
         If IsNumeric(c1) = False And c1 <> "NA" Then c1 = """" & c1 & """" : c22 = """" & c22 & """"
         If IsNumeric(c2) = False And c2 <> "NA" Then
@@ -25,12 +25,12 @@ Public Class var_recode
             c33 = """" & c33 & """"
         End If
 
-        vl(1) = c2
+        If c2 = "NA" Then vl(1) = c2 Else vl(1) = lstnewcode.Items.Item(0).ToString.Trim
         Dim c0 As String, c11 As String
         Dim vlevel As Integer = 1, m As Integer, mm As Integer
         m = 0
         ' Seeds the level list with the first new code that is not NA.
-        Do While vl(1) = "NA" And m < v1
+        Do While vl(1) = "NA" And m < v1 - 1
             m = m + 1
             vl(1) = lstnewcode.Items.Item(m).ToString.Trim
         Loop
@@ -71,8 +71,8 @@ Public Class var_recode
 
             If c0 <> "NA" Then
                 mm = 0 : p = 1
-                ' Collects the distinct non-NA new codes in vl(1..vlevel). vl has 21 slots, so it
-                ' can hold at most 20 levels.
+                ' Collects the distinct non-NA new codes in vl(1..vlevel). vl has one slot per code
+                ' after slot 0, so it can hold every level.
                 Do While mm = 0 And p <= vlevel
                     If c0 <> vl(p) Then
                         p = p + 1
@@ -240,11 +240,8 @@ Public Class var_recode
             s = Trim(InputBox("请输入新编码 ==> ", , ss, x, y))
             If s = "" Or s = "." Then
                 s = "NA"
-            Else
-                If IsNumeric(s) Then
-                    setNewcode(s)
-                End If
             End If
+            setNewcode(s)
         End If
         matchselected()
 
