@@ -45,10 +45,8 @@ Public Class view_inputlabel
         varid = MainFrame.varvw.Items(vidx).SubItems(1).Text.Trim
         sltvidx = vidx
         vtxt = a0.vtxt(varid.Trim)
-        ' curcodeidx is taken from the caller only when unset; after that saveinput advances it.
-        If curcodeidx = 0 Then
-            curcodeidx = codeidx
-        End If
+        ' curcodeidx is always taken from the caller; saveinput advances it afterwards.
+        curcodeidx = codeidx
         Call labelVarCode(vtxt, codeidx)
     End Sub
 
