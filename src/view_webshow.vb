@@ -39,8 +39,12 @@ Public Class view_webshow
     Public Sub showPng(pngfname As String, Optional fpath As String = "", Optional fname As String = "")
         Dim origfpath As String = fpath
         If fpath = "" Then
-            fname = fname2name(MainFrame.trvw.SelectedNode.Text)
-            fpath = a0.wkpath + "\" + fname
+            If MainFrame.trvw.SelectedNode Is Nothing Then
+                fpath = a0.wkpath
+            Else
+                fname = fname2name(MainFrame.trvw.SelectedNode.Text)
+                fpath = a0.wkpath + "\" + fname
+            End If
         End If
         showhtm = False
         btnback.Visible = True
@@ -119,7 +123,7 @@ Public Class view_webshow
             ' Keeps curidx in step when the user follows a thumbnail link rather than the Back or
             ' Forward buttons.
             For i = 0 To npngf
-                If StrComp(url, pngf(i), CompareMethod.Text) = 0 Then
+                If StrComp(Replace(WebBrowser1.Url.LocalPath, "\", "/"), Replace(pngf(i), "\", "/"), CompareMethod.Text) = 0 Then
                     curidx = i : Exit For
                 End If
             Next i
@@ -198,8 +202,9 @@ Public Class view_webshow
     ''' </summary>
     Private Function getCurHeight(Optional curht As Integer = 0)
         If curht = 0 And curidx > 0 Then
-            Dim bmp As Bitmap = New Bitmap(pngf(curidx))
-            curht = bmp.Height
+            Using bmp As Bitmap = New Bitmap(pngf(curidx))
+                curht = bmp.Height
+            End Using
         Else
             curht = 180
         End If
@@ -214,8 +219,9 @@ Public Class view_webshow
     End Function
     Private Function getCurWidth(Optional curwd As Integer = 0)
         If curwd = 0 And curidx > 0 Then
-            Dim bmp As Bitmap = New Bitmap(pngf(curidx))
-            curwd = bmp.Width
+            Using bmp As Bitmap = New Bitmap(pngf(curidx))
+                curwd = bmp.Width
+            End Using
         Else
             curwd = 180
         End If
