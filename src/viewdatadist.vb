@@ -251,9 +251,9 @@ Public Class viewdatadist
             Me.TopItem = Me.Items(k)
 
             ' set the previous selected row to the oldBackColor
-            If (curIdx >= 0) And (curIdx < Me.Items.Count) Then
-                Me.Items.Item(curIdx).BackColor = System.Drawing.Color.LightBlue
-            End If
+            For Each oldItem As ListViewItem In Me.Items
+                If oldItem.BackColor = System.Drawing.Color.LightPink Then oldItem.BackColor = System.Drawing.Color.LightBlue
+            Next
 
             ' highlight the first row of variable specified
             curIdx = k
@@ -384,6 +384,12 @@ Public Class viewdatadist
     End Sub
 
     Private curIdx As Integer
+    Private cmsRefresh As ContextMenuStrip
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso cmsRefresh IsNot Nothing Then cmsRefresh.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
 
     Private Sub refreshVasDist()
         a0.GetNewVarDist()
@@ -407,10 +413,13 @@ Public Class viewdatadist
                 a0.vidx = CInt(Mid(varid, 1, Len(varid) - 1))
                 ' Only derived variables, those above a0.nv, get the refresh menu.
                 If a0.vidx > a0.nv Then
-                    cms = New System.Windows.Forms.ContextMenuStrip
-                    With cms.Items
-                        .Add("刷新", Nothing, AddressOf refreshVasDist)
-                    End With
+                    If cmsRefresh Is Nothing Then
+                        cmsRefresh = New System.Windows.Forms.ContextMenuStrip
+                        With cmsRefresh.Items
+                            .Add("刷新", Nothing, AddressOf refreshVasDist)
+                        End With
+                    End If
+                    cms = cmsRefresh
                     cms.Show(Cursor.Position, ToolStripDropDownDirection.Right)
                 End If
             End If
