@@ -44,9 +44,13 @@ Public Class webshow
         End If
     End Sub
 
+    Private lastAddrMenu As ContextMenuStrip
+
     Private Sub txtAddress_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtAddress.MouseUp
         If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            If lastAddrMenu IsNot Nothing Then lastAddrMenu.Dispose()
             Dim Mnel As New ContextMenuStrip
+            lastAddrMenu = Mnel
             With Mnel.Items
                 .Add("Copy", Nothing, Sub() copyaddr())
             End With
