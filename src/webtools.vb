@@ -184,6 +184,9 @@ Public Class webtools
         wrt.WriteLine("setwd(""" & theath & """);")
         wrt.WriteLine(Rpst)
         wrt.Close()
+        If Err.Number <> 0 Then
+            Return Err.Number
+        End If
         Return 0
 
     End Function
