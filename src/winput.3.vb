@@ -120,7 +120,7 @@ Partial Public Class winput
                 ' A single extra value of 0, 1 or 2 fills the box through addVar2Cbx with that
                 ' code. Any other single value becomes the only item and the shown text.
                 If UBound(locate) = 2 Then
-                    If locate(2) = 2 Or locate(2) = 1 Or locate(2) = 0 Then
+                    If IsNumeric(locate(2)) AndAlso (locate(2) = 2 Or locate(2) = 1 Or locate(2) = 0) Then
                         addVar2Cbx(cbxbyvar, locate(2), True)
                     Else
                         cbxbyvar.Items.Add(locate(2))
@@ -234,7 +234,7 @@ Partial Public Class winput
                 lblcolvar.Location = New Point(locate(0), locate(1)) 'colvar name place (item(2))
                 cbxcolvar.Location = New Point(locate(0) + 5, locate(1) + 20) 'colvar combox place
                 If UBound(locate) = 2 Then
-                    If locate(2) = 2 Or locate(2) = 1 Or locate(2) = 0 Then
+                    If IsNumeric(locate(2)) AndAlso (locate(2) = 2 Or locate(2) = 1 Or locate(2) = 0) Then
                         addVar2Cbx(cbxcolvar, locate(2), True)
                     Else
                         cbxcolvar.Items.Add(locate(2))
@@ -279,7 +279,7 @@ Partial Public Class winput
                 ' resizing it.
                 cbxtimevar.Size = New Size(245, 21)
                 If UBound(locate) = 2 Then
-                    If locate(2) = 2 Or locate(2) = 1 Or locate(2) = 0 Then
+                    If IsNumeric(locate(2)) AndAlso (locate(2) = 2 Or locate(2) = 1 Or locate(2) = 0) Then
                         addVar2Cbx(cbxtimevar, locate(2), True)
                     Else
                         cbxtimevar.Items.Add(locate(2))
@@ -301,7 +301,7 @@ Partial Public Class winput
                 cbxstart.Location = New Point(locate(0) + 5, locate(1) + 20)
                 cbxstart.Size = New Size(245, 21)
                 If UBound(locate) = 2 Then
-                    If locate(2) = 2 Or locate(2) = 1 Or locate(2) = 0 Then
+                    If IsNumeric(locate(2)) AndAlso (locate(2) = 2 Or locate(2) = 1 Or locate(2) = 0) Then
                         addVar2Cbx(cbxstart, locate(2), True)
                     Else
                         cbxstart.Items.Add(locate(2))
@@ -323,7 +323,7 @@ Partial Public Class winput
                 cbxstop.Location = New Point(locate(0) + 5, locate(1) + 20)
                 cbxstop.Size = New Size(245, 21)
                 If UBound(locate) = 2 Then
-                    If locate(2) = 2 Or locate(2) = 1 Or locate(2) = 0 Then
+                    If IsNumeric(locate(2)) AndAlso (locate(2) = 2 Or locate(2) = 1 Or locate(2) = 0) Then
                         addVar2Cbx(cbxstop, locate(2), True)
                     Else
                         cbxstop.Items.Add(locate(2))
