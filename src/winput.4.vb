@@ -115,7 +115,7 @@ Partial Public Class winput
         ''
         If strtbvset(3) > "" Then
             ' Field 25 goes into the extra column only when the list has at least five columns.
-            If Trim(strtbvset(25)) > "" And lstxvar.Columns.Count >= 5 Then
+            If UBound(strtbvset) > 24 AndAlso Trim(strtbvset(25)) > "" AndAlso lstxvar.Columns.Count >= 5 Then
                 allsubs.varname2ListviewSvar(strtbvset(3), strtbvset(25), lstxvar)
             Else
                 allsubs.varname2ListviewItem(strtbvset(3), lstxvar)
