@@ -399,7 +399,7 @@ Partial Public Class winput
         ' still to be visited. Column 3 is compared as a number. A value of 5 or more asks whether
         ' to keep the variable as continuous and removes it on No. A value above 0 and below 5 is
         ' removed with a message. A value of 0 or less is kept.
-        If InStr(1, "曲线", lblsvar.Text.ToString) > 0 Then
+        If InStr(1, lblsvar.Text.ToString, "曲线") > 0 Then
             For i As Integer = lstsvar.Items.Count - 1 To 0 Step -1
                 Dim ndstr As String = lstsvar.Items(i).SubItems(3).Text.Trim
                 Dim varstr As String = lstsvar.Items(i).SubItems(1).Text
