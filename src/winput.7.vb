@@ -18,7 +18,7 @@ Partial Public Class winput
             allsubs.chkcoxclogit(cbxgeesubj, cbxtimevar, cbxstart, lstyvar)
         End If
         ' A blank title is replaced before the table is saved under it.
-        If txttitle.Text = "" Then
+        If txttitle.Text.Trim = "" Then
             txttitle.Text = "分析"
         End If
         ' For a Cox model the time can come from cbxtimevar, from a subject id, or from both start
