@@ -173,9 +173,13 @@ Public Class ProjectTests
         File.WriteAllText(Fn(d, "survey.txt"), "Survey export" & vbTab & "2024" & vbCrLf & "ID" & vbTab & "NAME" & vbTab & "W" & vbCrLf &
                           "1" & vbTab & """Li" & vbTab & "Ming""" & vbTab & "60" & vbCrLf & "2" & vbTab & "Bo" & vbTab & "72" & vbCrLf)
         NewProject(Fn(d, "survey.txt"), d, "SURVEY")
+        File.WriteAllText(Fn(d, "survey_lf.txt"), File.ReadAllText(Fn(d, "survey.txt")).Replace(vbCrLf, vbLf))
         Run(Sub()
                 Dim g = Forms.dlm2Data
                 Assert.True(g.Visible)
+                g.loadTxtFile(Fn(d, "survey_lf.txt"), 0)
+                Assert.Equal(4, g.lsttxtline.Items.Count)
+                g.loadTxtFile(Fn(d, "survey.txt"), 0)
                 Assert.Equal(4, g.lsttxtline.Items.Count)
                 g.lsttxtline.SelectedIndex = 1
                 g.setvarname()
@@ -468,6 +472,10 @@ Public Class ProjectTests
         Assert.Equal("文件不存在！", tryOpen(Fn(d, "none.ini")))
         Assert.Equal("项目设置文件(.ini) 错误！", tryOpen(Fn(d, "broken.ini")))
         Assert.StartsWith("请将数据分布文件（.dst）", tryOpen(Fn(nodst, Project.Name & ".ini")))
+        '.dst 的表头没有结束行: 打开不卡住
+        File.WriteAllLines(Fn(nodst, "data.dst"), File.ReadAllLines(Fn(Project.Dir, "data.dst"), Gbk).Where(Function(l) l.Trim <> "END OF HEADER"), Gbk)
+        Answers.Enqueue(DialogResult.Yes)
+        Assert.True(Threading.Tasks.Task.Run(Sub() tryOpen(Fn(nodst, Project.Name & ".ini"))).Wait(30000), "opening a .dst without its header end hangs")
         File.Move(Fn(Project.Dir, "data.Rdata"), Fn(Project.Dir, "data.Rdata.away"))
         Try
             Assert.EndsWith("data.Rdata 未找到！", tryOpen(Project.Ini))

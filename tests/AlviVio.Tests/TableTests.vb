@@ -323,6 +323,7 @@ Public Class TableTests
                 CallPriv(g, "btnsave_Click", Nothing, EventArgs.Empty)
                 Assert.Equal(2, Forms.a0.ntable)
                 Assert.Equal("AGE SEX", Split(Forms.a0.strtbvset(2), ChrW(0))(3))
+                Assert.Equal("TESTPROJ_2_tbl", Split(Forms.a0.strtbtitle(2), ChrW(0))(1))
                 Assert.Equal(first, Forms.a0.strtbvset(1))
                 Assert.Equal({"保存为一个新图表", "保存为一个新图表", "保存为一个新图表"}, Messages.ToArray())
                 CallPriv(g, "btnsave_Click", Nothing, EventArgs.Empty) '未改: 不问
