@@ -1,4 +1,4 @@
-'数据步骤 (jobs.md 14): 从 U_<idx>_<窗体> 菜单打开, 填表, 保存, 经服务写 R 代码 (p=wrtRdtmg), 运行 R, 得输出数据
+'数据步骤: 从 U_<idx>_<窗体> 菜单打开, 填表, 保存, 经服务写 R 代码 (p=wrtRdtmg), 运行 R, 得输出数据
 <Collection("ui")>
 Public Class DataStepTests
 

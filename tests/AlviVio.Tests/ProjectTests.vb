@@ -1,7 +1,7 @@
 Imports System.IO.Compression
 Imports System.Text
 
-'项目: 新建 (5), 打开 (6), 保存/退出/导入/项目面板/清理 (7), 项目输出 (8)
+'项目: 新建, 打开, 保存/退出/导入/项目面板/清理, 项目输出
 <Collection("ui")>
 Public Class ProjectTests
     Private Shared ReadOnly Gbk As Encoding = Encoding.GetEncoding(936)
@@ -56,7 +56,7 @@ Public Class ProjectTests
         Return d
     End Function
 
-    '==== 5. 新建项目 ====
+    '==== 新建项目 ====
 
     <Fact>
     Public Sub NewProjectFromCsvThroughTheMenuRunsRAndLoadsIt()
@@ -307,7 +307,7 @@ Public Class ProjectTests
         Assert.False(File.Exists(Fn(d2, "data.Rdata")))
     End Sub
 
-    '==== 6. 打开项目 ====
+    '==== 打开项目 ====
 
     <Fact>
     Public Sub OpenProjectFromTheRecentList()
@@ -498,7 +498,7 @@ Public Class ProjectTests
             End Sub)
     End Sub
 
-    '==== 7. 保存, 退出, 导入设置, 导入变量注解, 项目面板, 清理项目目录 ====
+    '==== 保存, 退出, 导入设置, 导入变量注解, 项目面板, 清理项目目录 ====
 
     <Fact>
     Public Sub SaveWritesTheChangedSettingsToTheIni()
@@ -699,7 +699,7 @@ Public Class ProjectTests
         Assert.True(File.Exists(Fn(d, "z.txt")))
     End Sub
 
-    '==== 8. 项目输出 ====
+    '==== 项目输出 ====
 
     <Fact>
     Public Sub ProjectWebsiteIsWrittenFromTheServiceTemplates()

@@ -1,6 +1,6 @@
 Imports System.Globalization
 
-'变量列表 (jobs.md 9), 新变量 (10), 数据分布 (11), 预测值与残差 (13), 以及它们所用的条件与文件名规则
+'变量列表, 新变量, 数据分布, 预测值与残差, 以及它们所用的条件与文件名规则
 <Collection("ui")>
 Public Class VariableTests
 
@@ -58,7 +58,7 @@ Public Class VariableTests
         Return x.ToString(CultureInfo.InvariantCulture)
     End Function
 
-    '========== 9. 变量列表
+    '========== 变量列表
 
     <Fact>
     Public Sub VariableListHidesAVariableShowsItAgainAndShowsItsCodes()
@@ -277,7 +277,7 @@ Public Class VariableTests
         Assert.Equal(t0, File.GetLastWriteTime(xls))
     End Sub
 
-    '========== 10. 新变量
+    '========== 新变量
 
     <Fact>
     Public Sub RecodeAndGroupingAreComputedByRAndReadBack()
@@ -404,7 +404,7 @@ Public Class VariableTests
             End Sub)
     End Sub
 
-    '========== 11. 数据分布
+    '========== 数据分布
 
     <Fact>
     Public Sub DistributionsOpenInTheirOwnWindowAndGoBackOnClose()
@@ -464,7 +464,7 @@ Public Class VariableTests
             End Sub)
     End Sub
 
-    '========== 13. 预测值与残差
+    '========== 预测值与残差
 
     '表 575 的设置, X 列表是普通的 (没有平滑项一列: sxf 空, 同 winput)
     Private Shared Function Vset575(y As String, dist As String, x As String, byvar As String, bc As String, lambda As String) As String
