@@ -37,7 +37,7 @@ Public Class matchsetting
         End If
     End Sub
 
-    Private Sub chkdup3_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkdup2.CheckedChanged
+    Private Sub chkdup2_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkdup2.CheckedChanged
         If chkdup2.Checked Then
             chkdup1.Checked = False
             txtdupid.Text = txt2

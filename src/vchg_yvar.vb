@@ -1,7 +1,7 @@
 Public Class vchg_yvar
     Dim thelstobj As Object, theidx, thetype As Integer
 
-    Private Sub btnok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave.Click
+    Private Sub btnsave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave.Click
         ' Only the part before ":" is compared, so "nb:negative binomial" matches "nb".
         ' Lowercasing lets "Gamma" match "gamma".
         Dim thedist As String = Split(Me.cbxdist.Text, ":")(0).ToLower.Trim, thelink As String = Split(Me.cbxlink.Text, ":")(0).ToLower.Trim
