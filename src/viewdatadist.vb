@@ -11,8 +11,6 @@ Public Class viewdatadist
 
         'allow draging
         Me.AllowDrop = True
-        ' define current selected varibles row index to ZERO
-        curIdx = 0
         ' insert a column for full label
         Dim wc As Integer = MainFrame.SplitContainer1.Panel2.Width
         With MyBase.Columns
@@ -256,8 +254,7 @@ Public Class viewdatadist
             Next
 
             ' highlight the first row of variable specified
-            curIdx = k
-            Me.Items.Item(curIdx).BackColor = System.Drawing.Color.LightPink
+            Me.Items.Item(k).BackColor = System.Drawing.Color.LightPink
 
         End If
     End Sub
@@ -383,7 +380,6 @@ Public Class viewdatadist
 
     End Sub
 
-    Private curIdx As Integer
     Private cmsRefresh As ContextMenuStrip
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
