@@ -157,7 +157,7 @@ Public Class a1_openproject
                     End If
 
                 End If
-                If Not IO.File.Exists(delimited(0) & "\" & a0.ssdname & ".Rdata") Then
+                If Not IO.File.Exists(delimited(0) & "\" & a0.ssdname & ".Rdata") AndAlso Not IO.File.Exists(a0.wkpath & "\" & a0.ssdname & ".Rdata") Then
                     MsgBox("请将原始的数据文件: " & delimited(1) & ".Rdata 复制到：" & a0.wkpath, , "数据文件未找到")
                     FILE.Close()
                     Exit Function
@@ -259,7 +259,7 @@ line2:
                 delimited = Split(a0.sltvars, " ")
                 a0.sltvars = ""
                 For x1 As Integer = 0 To UBound(delimited)
-                    If delimited(x1) <= a0.nv Then a0.sltvars &= " " & delimited(x1)
+                    If delimited(x1) > "" AndAlso delimited(x1) <= a0.nv Then a0.sltvars &= " " & delimited(x1)
                 Next
                 For x1 As Integer = a0.nv + 1 To a0.nnv
                     a0.sltvars &= " " & x1
@@ -369,6 +369,7 @@ line2:
     End Sub
     Sub readmsdProjects()
         On Error Resume Next
+        If Not IO.File.Exists(a0.msdFName) Then a0.noldproject = 0 : Exit Sub
         Dim currentini As String = ""
         Dim FILE As New System.IO.StreamReader(a0.msdFName, System.Text.Encoding.GetEncoding(rencode))
         ' Skip the five header lines written by writemsd.

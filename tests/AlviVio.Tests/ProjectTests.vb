@@ -450,9 +450,18 @@ Public Class ProjectTests
                     Assert.Equal({cur, other}, {.oldproject(1), .oldproject(2)})
                 End With
             End Sub)
+        '还没有 .msd (首次运行): 读出空表, 不卡住
+        Dim msd As String = [Get](Function() Forms.a0.msdFName)
+        File.Move(msd, msd & ".away")
+        Try
+            Assert.True(Threading.Tasks.Task.Run(Sub() Run(Sub() Forms.a1_openproject.readmsdProjects())).Wait(30000), "reading a missing .msd hangs")
+            Run(Sub() Assert.Equal(0, Forms.a0.noldproject))
+        Finally
+            File.Move(msd & ".away", msd)
+        End Try
     End Sub
 
-    '打开的错误: .ini 不存在, .ini 坏了, .dst 不在, .Rdata 不在
+    '打开的错误: .ini 不存在, .ini 坏了, .dst 不在, .Rdata 不在; 新变量有空行而选择行有多余的空格时照样打开
     <Fact>
     Public Sub OpenProjectReportsMissingOrBrokenFiles()
         Open()
@@ -483,9 +492,23 @@ Public Class ProjectTests
             File.Move(Fn(Project.Dir, "data.Rdata.away"), Fn(Project.Dir, "data.Rdata"))
         End Try
         Run(Sub() Assert.Equal(0, Forms.a0.nv))
+        '新变量中有空行, 选择行有多余的空格: 照样打开
+        Dim lines = File.ReadAllLines(Project.Ini, Gbk).ToList()
+        Dim at = lines.IndexOf("6" & ChrW(0) & "6" & ChrW(0) & "TRUE")
+        lines(at) = "6" & ChrW(0) & "7" & ChrW(0) & "TRUE"
+        lines.Insert(at + 1, "")
+        lines(at + 2) = "2  5"
+        File.WriteAllLines(Project.Ini, lines, Gbk)
+        Messages.Clear()
+        Run(Sub()
+                Forms.a1_openproject.txtprojectname.Text = Project.Ini
+                Forms.a1_openproject.openProject()
+                Assert.Equal("2 5", Forms.a0.sltvars)
+            End Sub)
+        Assert.Empty(Messages)
     End Sub
 
-    '移动过的项目: .ini 旁边有 .Rdata 时问用哪个; 原数据目录不在时直接用旁边的
+    '移动过的项目: .ini 旁边有 .Rdata 时问用哪个; 原数据目录不在时直接用旁边的; 原项目目录不在而数据在别处时, 复制数据后打开
     <Fact>
     Public Sub AMovedProjectAsksWhichDataToUse()
         Dim d As String = OpenCopy("moved")
@@ -496,6 +519,21 @@ Public Class ProjectTests
                 Assert.Equal(d, Forms.a0.wkpath)
                 Assert.Equal(Project.Dir, Forms.a0.ssdpath)
             End Sub)
+        '原项目目录已不在, 数据在别处: 数据复制到项目目录后打开
+        Dim d2 As String = NewDir("moved2")
+        File.Copy(Fn(d, "data.dst"), Fn(d2, "data.dst"))
+        Dim lines = File.ReadAllLines(Fn(d, Project.Name & ".ini"), Gbk)
+        lines(1) = Fn(d2, "old") & lines(1).Substring(lines(1).IndexOf(ChrW(0)))
+        File.WriteAllLines(Fn(d2, Project.Name & ".ini"), lines, Gbk)
+        Messages.Clear()
+        Run(Sub()
+                Forms.a1_openproject.txtprojectname.Text = Fn(d2, Project.Name & ".ini")
+                Forms.a1_openproject.openProject()
+                Assert.Equal(d2, Forms.a0.wkpath)
+                Assert.Equal(6, Forms.a0.nv)
+            End Sub)
+        Assert.Empty(Messages)
+        Assert.True(File.Exists(Fn(d2, "data.Rdata")))
     End Sub
 
     '==== 保存, 退出, 导入设置, 导入变量注解, 项目面板, 清理项目目录 ====
