@@ -106,7 +106,7 @@ Public Class viewVariables
         ' Rows are added in the order given by sltvars, not in numeric order.
         For k As Integer = 0 To UBound(smg)
             s1 = Replace(s1, "." + smg(k) + ".", ".")
-            If Trim(smg(k)) > "" And smg(k) <= a0.nnv Then
+            If Trim(smg(k)) > "" AndAlso smg(k) <= a0.nnv Then
                 If a0.vtxt(CType(smg(k), Integer)).Trim > "" Then
                     yes = "S"
                     sltrows = sltrows + 1
@@ -125,7 +125,7 @@ Public Class viewVariables
 
         hs = Split(s1, ".")
         For k As Integer = 0 To UBound(hs)
-            hideVars(k + 1) = hs(k)
+            hideVars(k) = hs(k)
         Next
 
     End Sub
@@ -235,10 +235,12 @@ Public Class viewVariables
                             End If
                         End If
                     Next k1
-                    ' The new variable is already added at this point; leaving here also stops
-                    ' processing the remaining selected rows.
+                    ' The new variable is already added at this point, so it is deleted again; leaving
+                    ' here also stops processing the remaining selected rows.
                     If nVcatg > 100 Then
                         MsgBox("超过100个分类, 不宜按分类变量处理")
+                        a0.vtxt(a0.nnv) = ""
+                        Me.removeVarAndCode(Me.Items.Count - 1)
                         Exit Sub
                     End If
                     sgg(1) = CStr(nVcatg)
@@ -511,6 +513,10 @@ Public Class viewVariables
                             noldvarnotimp += " " + v(0)
                         End If
                     Next
+                Else
+                    For i As Integer = 1 To nv
+                        l = sr.ReadLine()
+                    Next
                 End If
                 overwriteinfo = "无新变量/分析图表被引入"
                 If nrcds > 0 Then overwriteinfo = CStr(nrcds) + " 变量被引入!"
@@ -716,7 +722,7 @@ Public Class viewVariables
         ' returned instead of adding a duplicate.
         For iv As Integer = a0.nv + 1 To a0.nnv
             vst = Split(a0.vtxt(iv), Chr(0))
-            If StrComp(nwvl(3), vst(3), vbTextCompare) = 0 Then
+            If a0.vtxt(iv) > "" AndAlso StrComp(nwvl(3), vst(3), vbTextCompare) = 0 Then
                 dupvarid = iv
                 Exit For
             End If

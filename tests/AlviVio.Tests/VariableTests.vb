@@ -118,6 +118,13 @@ Public Class VariableTests
                 Pick("SCORE", "AGE")
                 v.copySltLstItemVname1()
                 Assert.Equal(String.Join(",", Texts(v, 2).Where(Function(s) s = "AGE" Or s = "SCORE")), Clipboard.GetText())
+
+                '保存的选择 (多余的空格): 只列出选中的, 全部显示时其余的按序回来
+                Forms.a0.sltvars = "2  5 "
+                v.initialOpenVariables1()
+                Assert.Equal({"AGE", "SCORE"}, Texts(v, 2))
+                v.unHideAllVars()
+                Assert.Equal({"AGE", "SCORE", "CITY", "GROUP", "SEX", "ID"}, Texts(v, 2))
             End Sub)
     End Sub
 
@@ -180,6 +187,18 @@ Public Class VariableTests
                 Assert.Equal({"7", "8"}, Texts(v, 1).Skip(6))
             End Sub)
         Assert.Contains(Messages, Function(m) m.StartsWith("GROUP 有如下编码: 1 2 3"))
+        '超过 100 个取值: 分类型的复本不留下
+        Dim d As String = NewDir("manyvalues")
+        File.WriteAllText(Path.Combine(d, "many.txt"), "ID" & vbTab & "X" & vbCrLf & String.Join(vbCrLf, Enumerable.Range(1, 110).Select(Function(i) i & vbTab & i * 1.5)) & vbCrLf)
+        NewProject(Path.Combine(d, "many.txt"), d, "MANY")
+        Messages.Clear()
+        Run(Sub()
+                Pick("X")
+                Forms.MainFrame.varvw.set2catg()
+                Assert.Equal("", Forms.a0.vtxt(3))
+                Assert.Equal({"ID", "X"}, Texts(Forms.MainFrame.varvw, 2))
+            End Sub)
+        Assert.Equal("超过100个分类, 不宜按分类变量处理", Messages.Last())
     End Sub
 
     <Fact>
@@ -221,6 +240,8 @@ Public Class VariableTests
                 Pick("AGE")
                 v.hideTheVar()
                 Assert.StartsWith("AGE" & ChrW(0), a.vtxt(2))
+                '删除之后再加新变量
+                Assert.Equal(12, v.chkaddnewvariable("AGE", 0, "Age"))
             End Sub)
         Assert.False(File.Exists(vsfile))
     End Sub
