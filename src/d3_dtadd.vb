@@ -80,7 +80,7 @@ Public Class d3_dtadd
             For i As Integer = 0 To UBound(datanames)
                 Dim ps2 As New ListViewItem(datanames(i))
                 If app = 2 Then
-                    ps2.SubItems.Add(Replace(Mid(tv(2), i + 1, 1), "2", "."))
+                    ps2.SubItems.Add(Replace(Mid(tv(2), i + 2, 1), "2", "."))
                 Else
                     ps2.SubItems.Add(" ")
                 End If
@@ -183,7 +183,7 @@ Public Class d3_dtadd
     End Sub
 
     Public Sub removeSelectData()
-        lstdata.SelectedItems(0).Remove()
+        If lstdata.SelectedIndices(0) <> 0 Then lstdata.SelectedItems(0).Remove()
     End Sub
     Public Sub setoutid21()
         lstdata.Items.Item(lstdata.SelectedIndices(0)).SubItems(1).Text = "1"
@@ -331,7 +331,7 @@ Public Class d3_dtadd
     End Sub
 
     Private Sub lstdata_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstdata.SelectedIndexChanged
-        If tlp = 0 Then
+        If tlp = 0 AndAlso lstdata.SelectedItems.Count > 0 Then
             ToolTip1.Show(lstdata.SelectedItems(0).SubItems(0).Text, lstdata)
             tlp = 1
         Else
@@ -477,6 +477,7 @@ Public Class d3_dtadd
             End If
             If nqt1 = 1 Then
                 dlm = Chr(39) & "," & Chr(39)
+                dh1 = 0
                 ntot = UBound(Split(Replace(line(1), Chr(39) & ", " & Chr(39), dlm), dlm))
                 For i = 2 To ncnt
                     ncnt1 = UBound(Split(Replace(line(i), Chr(39) & ", " & Chr(39), dlm), dlm))
@@ -484,6 +485,7 @@ Public Class d3_dtadd
                 Next i
                 If dh1 = 0 Then getDLM = "CSV1" : Exit Function
                 dlm = Chr(39) & Chr(32) & Chr(39)
+                dh1 = 0
                 ntot = UBound(Split(line(1), dlm))
                 For i = 2 To ncnt
                     ncnt1 = UBound(Split(line(i), dlm))

@@ -96,12 +96,20 @@ Public Class DataStepTests
 
     <Fact>
     Public Sub MergeByIdAddsTheVariablesOfAnotherFile()
-        Dim labs As String = Path.Combine(NewDir("merge"), "labs.csv")
+        Dim md As String = NewDir("merge")
+        Dim labs As String = Path.Combine(md, "labs.csv")
         File.WriteAllText(labs, "ID,HB" & vbCrLf & "1,12.5" & vbCrLf & "2,13.1" & vbCrLf)
+        '单引号括起的字段 (CSV1); 输出编码 0: 其 ID 不进输出
+        Dim quoted As String = Path.Combine(md, "quoted.csv")
+        File.WriteAllText(quoted, "'ID','CITY'" & vbCrLf & "'98','X, Y'" & vbCrLf & "'99','Z'" & vbCrLf)
         Dim f = CType(OpenStep("U_32_d3_dtadd"), Global.AlviVio.d3_dtadd)
         Run(Sub()
                 AnswerFile(Forms.MainFrame.OpenFileDialog1, labs)
                 CallPriv(f, "btnbrowstothdata_Click", Nothing, EventArgs.Empty)
+                AnswerFile(Forms.MainFrame.OpenFileDialog1, quoted)
+                CallPriv(f, "btnbrowstothdata_Click", Nothing, EventArgs.Empty)
+                f.lstdata.Items(2).Selected = True
+                f.setoutid20()
                 f.cbxid.Text = "ID"
                 CallPriv(f, "btnOK_Click", Nothing, EventArgs.Empty)
             End Sub)
@@ -109,5 +117,15 @@ Public Class DataStepTests
         Assert.Equal(25, rows.Length)
         Assert.Equal({"ID" & vbTab & "AGE" & vbTab & "SEX" & vbTab & "GROUP" & vbTab & "SCORE" & vbTab & "CITY" & vbTab & "HB",
                       "1" & vbTab & "21.5" & vbTab & "2" & vbTab & "2" & vbTab & "57.1" & vbTab & "B" & vbTab & "12.5"}, rows.Take(2))
+        '再打开保存的步骤: 各文件的输出编码; 当前数据文件一行删不掉; 选择为空时不出错
+        Run(Sub()
+                Forms.MainFrame.recallDtmgForm(f.thisDtmgNumber)
+                Dim g = CType(Forms.MainFrame.curFormObj, Global.AlviVio.d3_dtadd)
+                Assert.Equal({".", ".", "0"}, g.lstdata.Items.Cast(Of ListViewItem).Select(Function(it) it.SubItems(1).Text))
+                CallPriv(g, "lstdata_SelectedIndexChanged", g.lstdata, EventArgs.Empty)
+                g.lstdata.Items(0).Selected = True
+                g.removeSelectData()
+                Assert.Equal(3, g.lstdata.Items.Count)
+            End Sub)
     End Sub
 End Class
