@@ -574,8 +574,8 @@ L0:
 
     Sub colCombine()
         Dim flag As Boolean = False
-        If id.ToUpper <> id2.ToUpper Then
-            flag = False
+        If id2 = "" Or id.ToUpper <> id2.ToUpper Then
+            flag = True
         End If
 
         For c As Integer = 0 To lvw2.Columns.Count - 1
@@ -583,8 +583,8 @@ L0:
                 lvw.Columns.Add(lvw2.Columns(cOrder2(c)).Text)
             End If
         Next
-        ' Row r of file one receives row r of file two. Every column except the one at idcol2 is
-        ' appended, in file two's display order.
+        ' Row r of file one receives row r of file two. Every column except file two's ID, when it
+        ' matches file one's, is appended, in file two's display order.
         For r As Integer = 0 To lvw.Items.Count - 1
             For c As Integer = 0 To lvw2.Columns.Count - 1
                 If flag Or idcol2 <> cOrder2(c) Then

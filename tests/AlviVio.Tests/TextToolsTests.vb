@@ -30,6 +30,19 @@ Public Class TextToolsTests
             End Sub)
         Dim lines = File.ReadAllLines(outf)
         Assert.Equal({"*ID" & vbTab & "AGE" & vbTab & "SEX", "1" & vbTab & "30" & vbTab & "M", "2" & vbTab & "40" & vbTab & " ", "3" & vbTab & "50" & vbTab & "F"}, lines)
+        '没有编号列时, 文件二的列全部逐行加到文件一
+        File.WriteAllText(Path.Combine(d, "c.txt"), "ID" & vbTab & "SEX" & vbCrLf & "1" & vbTab & "M" & vbCrLf & "2" & vbTab & "F" & vbCrLf & "3" & vbTab & "F" & vbCrLf)
+        Run(Sub()
+                Dim f = Forms.textMatch
+                f.Show()
+                f.loadTxtFile(Path.Combine(d, "a.txt"), 1)
+                f.loadTxtFile(Path.Combine(d, "c.txt"), 2)
+                CallPriv(f, "menuFile1_dropDownOpening", Nothing, EventArgs.Empty)
+                CallPriv(f, "addcolumn1_Click", Nothing, EventArgs.Empty)
+                Assert.Equal({"ID", "AGE", "ID", "SEX"}, f.lvw.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text))
+                Assert.Equal({"1", "30", "1", "M"}, f.lvw.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text))
+                f.Close()
+            End Sub)
     End Sub
 
     <Fact>
