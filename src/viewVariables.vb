@@ -235,8 +235,8 @@ Public Class viewVariables
                             End If
                         End If
                     Next k1
-                    ' The new variable is already added at this point, so it is deleted again; leaving
-                    ' here also stops processing the remaining selected rows.
+                    ' The new variable is already added at this point, so it is deleted again.
+                    ' Leaving here also stops processing the remaining selected rows.
                     If nVcatg > 100 Then
                         MsgBox("超过100个分类, 不宜按分类变量处理")
                         a0.vtxt(a0.nnv) = ""
@@ -487,7 +487,7 @@ Public Class viewVariables
         If UBound(v) > 0 Then
             If (IsNumeric(v(0)) And IsNumeric(v(1))) Then
                 ' The two numbers bracket the new-variable records. For example, "120", "125"
-                ' means 5 records. The third field says whether they are read and added.
+                ' means 5 records. The third field says whether they are added or only skipped.
                 nv = CInt(v(1) - v(0))
                 Dim nrcds As Integer = 0
                 Dim overwrite As Boolean
