@@ -602,40 +602,38 @@ Public Class ProjectTests
         lines(at) = "6" & ChrW(0) & "8" & ChrW(0) & "TRUE"
         lines.Insert(at + 1, Project.Vtxt("AGE2", 0, "", "AGE2<-AGE*2", "Age doubled", ""))
         lines.Insert(at + 2, Project.Vtxt("SEX", 0, "", "SEX<-1", "", ""))
-        File.WriteAllLines(other, lines, Gbk)
+        Dim importOther = Sub(check As Action)
+                              File.WriteAllLines(other, lines, Gbk)
+                              Run(Sub()
+                                      OnDialog = PickFile(other)
+                                      Try
+                                          Forms.MainFrame.importini()
+                                      Finally
+                                          OnDialog = Nothing
+                                      End Try
+                                      check()
+                                  End Sub)
+                          End Sub
         Messages.Clear()
-        Run(Sub()
-                OnDialog = PickFile(other)
-                Try
-                    Forms.MainFrame.importini()
-                Finally
-                    OnDialog = Nothing
-                End Try
-                With Forms.a0
-                    Assert.Equal(7, .nnv)
-                    Assert.StartsWith("AGE2" & ChrW(0), .vtxt(7))
-                End With
-                Assert.Equal("Age doubled", Forms.MainFrame.varvw.Items(6).SubItems(3).Text)
-            End Sub)
+        importOther(Sub()
+                        With Forms.a0
+                            Assert.Equal(7, .nnv)
+                            Assert.StartsWith("AGE2" & ChrW(0), .vtxt(7))
+                        End With
+                        Assert.Equal("Age doubled", Forms.MainFrame.varvw.Items(6).SubItems(3).Text)
+                    End Sub)
         Assert.Equal("1 变量被引入!" & vbCrLf & "下列变量已存在，没有再被引入: SEX", Messages(0))
         '第三个字段为 FALSE: 新变量行不引入, 但被略过, 其后的分析表照样读入
         lines(at) = "6" & ChrW(0) & "8" & ChrW(0) & "FALSE"
         lines(at + 14) = "1" & vbTab & "0"
         lines.InsertRange(at + 15, {String.Join(ChrW(0), {"Imported table", "OTHER_1", "575", "winput", "", ""}), "", ""})
-        File.WriteAllLines(other, lines, Gbk)
-        Run(Sub()
-                OnDialog = PickFile(other)
-                Try
-                    Forms.MainFrame.importini()
-                Finally
-                    OnDialog = Nothing
-                End Try
-                With Forms.a0
-                    Assert.Equal(7, .nnv)
-                    Assert.Equal(1, .ntable)
-                    Assert.StartsWith("Imported table" & ChrW(0), .strtbtitle(1))
-                End With
-            End Sub)
+        importOther(Sub()
+                        With Forms.a0
+                            Assert.Equal(7, .nnv)
+                            Assert.Equal(1, .ntable)
+                            Assert.StartsWith("Imported table" & ChrW(0), .strtbtitle(1))
+                        End With
+                    End Sub)
     End Sub
 
     '导入变量注解: 计数格式与分块格式 (readvlbl, vlblstring2vtxt)
